@@ -1,0 +1,6 @@
+''' <summary>
+''' Holds no data; UnitConverter takes it only as a parameter.
+''' </summary>
+Public Class Database
+
+End Class

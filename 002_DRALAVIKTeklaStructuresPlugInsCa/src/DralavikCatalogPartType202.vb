@@ -1,0 +1,37 @@
+Imports DRALAVIK.TeklaStructures.PlugIns.SelectorPlugIn
+Imports Tekla.Structures.Model
+Imports Tekla.Structures.Plugins
+Imports Tekla.Structures
+Imports Tekla.Structures.Dialog
+Imports DRALAVIK.Catalog.ThreeD.Database
+Imports DRALAVIK.Catalog.ThreeDdatabase.Firebird
+
+''' <summary>
+''' The PluginUserInterface string must name the dialog's full type, including namespace, or the
+''' dialog cannot be found.
+''' </summary>
+<Plugin("DRALAVIK_CATALOG_PART__TYPE_202")>
+<PluginUserInterface("DRALAVIK.TeklaStructures.PlugIns.Catalog.LiType202PropForm")>
+Public Class DralavikCatalogPartType202
+    Inherits DralavikCatalogPluginBasePartnoEdimBotCon
+
+
+    Public Sub New(ByVal data As StructuresBaseDataPartNoEdimBotCon)
+        MyBase.New(data)
+    End Sub
+
+    Public Overrides Function GetTypschluessel() As String
+        Return "TYPE20.2.."
+    End Function
+
+    Public Overrides Function GetEdim() As Double
+        ' CType throws InvalidCastException when the catalog's database object is not a
+        ' CustomPart3DdataDB.
+        Return CType(modVelvavex4TsDb.DimDataDb(data.Catalog), DRALAVIK.Catalog.ThreeD.Database.Database.CustomPart3DdataDB).LiDB_GetType202(data.PartNo).e
+    End Function
+
+    Public Overrides Sub CreatePart(ByVal objList As System.Collections.Generic.List(Of Tekla.Structures.Model.ModelObject))
+        LiType20.Li_20_2(data.Catalog, data.PartNo, data.dEdim, data.bWithBottomCon, objList)
+    End Sub
+
+End Class

@@ -1,0 +1,22 @@
+Imports Tekla.Structures.Plugins
+Imports DRALAVIK.PluginSelector
+Imports Tekla.Structures.Catalogs
+Imports Tekla.Structures.Dialog
+
+''' <summary>
+''' The plugin name identifies this component in models; the interface string must match
+''' LiType71PropForm's full name, or the dialog cannot be found.
+''' </summary>
+<Plugin("DRALAVIK_CATALOG_PART__TYPE_71")>
+<PluginUserInterface("DRALAVIK.TeklaStructures.PlugIns.Catalog.LiType71PropForm")>
+Public Class DralavikCatalogPartType71
+    Inherits DralavikCatalogPluginBasePartno
+
+    Sub New(ByVal data As StructuresBaseDataPartNo)
+        MyBase.New(data)
+    End Sub
+
+    Public Overrides Sub CreatePart(objList As System.Collections.Generic.List(Of Tekla.Structures.Model.ModelObject))
+        LiType71.Li71(data.Catalog, data.PartNo, objList)
+    End Sub
+End Class

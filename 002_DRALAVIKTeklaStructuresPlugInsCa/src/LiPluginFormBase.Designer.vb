@@ -1,0 +1,3 @@
+Partial Public Class LiPluginFormBase
+    Inherits Tekla.Structures.Dialog.PluginFormBase
+End Class

@@ -1,0 +1,13 @@
+Public Class LiType51PropForm
+
+    Public Overrides ReadOnly Property Typschluessel() As String
+        Get
+            Return "TYPE51"
+        End Get
+    End Property
+
+    Private Sub PropForm_Load(sender As Object, e As EventArgs) Handles Me.Load
+        ' Only the part-number box and select button are passed; the remaining slots stay Nothing.
+        Init(Me.OkApplyModifyGetOnOffCancel1, Me.partnoTextBox, Me.btnSelectPartNumber, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+    End Sub
+End Class

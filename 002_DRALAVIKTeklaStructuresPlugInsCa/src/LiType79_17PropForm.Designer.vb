@@ -1,0 +1,302 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class LiType79_17PropForm
+    Inherits DRALAVIK.TeklaStructures.PlugIns.Catalog.LiKonstanthängerPluginFormBase
+
+    'Das Formular überschreibt den Löschvorgang, um die Komponentenliste zu bereinigen.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Wird vom Windows Form-Designer benötigt.
+    Private components As System.ComponentModel.IContainer
+
+    'Hinweis: Die folgende Prozedur ist für den Windows Form-Designer erforderlich.
+    'Das Bearbeiten ist mit dem Windows Form-Designer möglich.  
+    'Das Bearbeiten mit dem Code-Editor ist nicht möglich.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.OkApplyModifyGetOnOffCancel = New Tekla.Structures.Dialog.UIControls.OkApplyModifyGetOnOffCancel()
+        Me.SaveLoad = New Tekla.Structures.Dialog.UIControls.SaveLoad()
+        Me.partnoCheckBox = New System.Windows.Forms.CheckBox()
+        Me.partnoTextBox = New System.Windows.Forms.TextBox()
+        Me.btnSelectPartNumber = New System.Windows.Forms.Button()
+        Me.lLdimInfo = New System.Windows.Forms.Label()
+        Me.LdimTextBox = New System.Windows.Forms.TextBox()
+        Me.ldimCheckBox = New System.Windows.Forms.CheckBox()
+        Me.blockposCheckBox = New System.Windows.Forms.CheckBox()
+        Me.lBlockPosInfo = New System.Windows.Forms.Label()
+        Me.lEdimInfo = New System.Windows.Forms.Label()
+        Me.blockposTextBox = New System.Windows.Forms.TextBox()
+        Me.edimTextBox = New System.Windows.Forms.TextBox()
+        Me.edimCheckBox = New System.Windows.Forms.CheckBox()
+        Me.catalogCheckBox = New System.Windows.Forms.CheckBox()
+        Me.catalogTextBox = New System.Windows.Forms.TextBox()
+        Me.SuspendLayout()
+        '
+        'structuresExtender
+        '
+        Me.structuresExtender.SetAttributeName(Me.OkApplyModifyGetOnOffCancel, Nothing)
+        Me.structuresExtender.SetAttributeTypeName(Me.OkApplyModifyGetOnOffCancel, Nothing)
+        Me.structuresExtender.SetBindPropertyName(Me.OkApplyModifyGetOnOffCancel, Nothing)
+        '
+        'OkApplyModifyGetOnOffCancel
+        '
+        Me.OkApplyModifyGetOnOffCancel.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.OkApplyModifyGetOnOffCancel.Location = New System.Drawing.Point(0, 310)
+        Me.OkApplyModifyGetOnOffCancel.Name = "OkApplyModifyGetOnOffCancel"
+        Me.OkApplyModifyGetOnOffCancel.Size = New System.Drawing.Size(672, 29)
+        Me.OkApplyModifyGetOnOffCancel.TabIndex = 0
+        '
+        'structuresExtender
+        '
+        Me.structuresExtender.SetAttributeName(Me.SaveLoad, Nothing)
+        Me.structuresExtender.SetAttributeTypeName(Me.SaveLoad, Nothing)
+        Me.SaveLoad.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
+        Me.structuresExtender.SetBindPropertyName(Me.SaveLoad, Nothing)
+        Me.SaveLoad.Dock = System.Windows.Forms.DockStyle.Top
+        Me.SaveLoad.HelpFileType = Tekla.Structures.Dialog.UIControls.SaveLoad.HelpFileTypeEnum.General
+        Me.SaveLoad.HelpKeyword = ""
+        Me.SaveLoad.HelpUrl = ""
+        Me.SaveLoad.Location = New System.Drawing.Point(0, 0)
+        Me.SaveLoad.Name = "SaveLoad"
+        Me.SaveLoad.SaveAsText = ""
+        Me.SaveLoad.Size = New System.Drawing.Size(672, 43)
+        Me.SaveLoad.TabIndex = 1
+        Me.SaveLoad.UserDefinedHelpFilePath = Nothing
+        '
+        'partnoCheckBox
+        '
+        Me.structuresExtender.SetAttributeName(Me.partnoCheckBox, "partno")
+        Me.structuresExtender.SetAttributeTypeName(Me.partnoCheckBox, Nothing)
+        Me.partnoCheckBox.AutoSize = True
+        Me.structuresExtender.SetBindPropertyName(Me.partnoCheckBox, Nothing)
+        Me.structuresExtender.SetIsFilter(Me.partnoCheckBox, True)
+        Me.partnoCheckBox.Location = New System.Drawing.Point(23, 62)
+        Me.partnoCheckBox.Name = "partnoCheckBox"
+        Me.partnoCheckBox.Size = New System.Drawing.Size(81, 17)
+        Me.partnoCheckBox.TabIndex = 29
+        Me.partnoCheckBox.Text = "albl_PartNo"
+        Me.partnoCheckBox.UseVisualStyleBackColor = True
+        '
+        'partnoTextBox
+        '
+        Me.structuresExtender.SetAttributeName(Me.partnoTextBox, "partno")
+        Me.structuresExtender.SetAttributeTypeName(Me.partnoTextBox, "String")
+        Me.structuresExtender.SetBindPropertyName(Me.partnoTextBox, Nothing)
+        Me.partnoTextBox.Location = New System.Drawing.Point(112, 60)
+        Me.partnoTextBox.Name = "partnoTextBox"
+        Me.partnoTextBox.Size = New System.Drawing.Size(130, 20)
+        Me.partnoTextBox.TabIndex = 64
+        '
+        'btnSelectPartNumber
+        '
+        Me.structuresExtender.SetAttributeName(Me.btnSelectPartNumber, Nothing)
+        Me.structuresExtender.SetAttributeTypeName(Me.btnSelectPartNumber, Nothing)
+        Me.structuresExtender.SetBindPropertyName(Me.btnSelectPartNumber, Nothing)
+        Me.btnSelectPartNumber.Location = New System.Drawing.Point(248, 58)
+        Me.btnSelectPartNumber.Name = "btnSelectPartNumber"
+        Me.btnSelectPartNumber.Size = New System.Drawing.Size(75, 23)
+        Me.btnSelectPartNumber.TabIndex = 65
+        Me.btnSelectPartNumber.Text = "albl_select"
+        Me.btnSelectPartNumber.UseVisualStyleBackColor = True
+        '
+        'lLdimInfo
+        '
+        Me.structuresExtender.SetAttributeName(Me.lLdimInfo, Nothing)
+        Me.structuresExtender.SetAttributeTypeName(Me.lLdimInfo, Nothing)
+        Me.lLdimInfo.AutoSize = True
+        Me.structuresExtender.SetBindPropertyName(Me.lLdimInfo, Nothing)
+        Me.lLdimInfo.Location = New System.Drawing.Point(456, 266)
+        Me.lLdimInfo.Name = "lLdimInfo"
+        Me.lLdimInfo.Size = New System.Drawing.Size(10, 13)
+        Me.lLdimInfo.TabIndex = 71
+        Me.lLdimInfo.Text = "."
+        '
+        'LdimTextBox
+        '
+        Me.structuresExtender.SetAttributeName(Me.LdimTextBox, "Ldim")
+        Me.structuresExtender.SetAttributeTypeName(Me.LdimTextBox, "Double")
+        Me.structuresExtender.SetBindPropertyName(Me.LdimTextBox, Nothing)
+        Me.LdimTextBox.Location = New System.Drawing.Point(459, 240)
+        Me.LdimTextBox.Name = "LdimTextBox"
+        Me.LdimTextBox.Size = New System.Drawing.Size(117, 20)
+        Me.LdimTextBox.TabIndex = 70
+        '
+        'ldimCheckBox
+        '
+        Me.structuresExtender.SetAttributeName(Me.ldimCheckBox, "Ldim")
+        Me.structuresExtender.SetAttributeTypeName(Me.ldimCheckBox, Nothing)
+        Me.ldimCheckBox.AutoSize = True
+        Me.structuresExtender.SetBindPropertyName(Me.ldimCheckBox, Nothing)
+        Me.ldimCheckBox.Checked = True
+        Me.ldimCheckBox.CheckState = System.Windows.Forms.CheckState.Checked
+        Me.structuresExtender.SetIsFilter(Me.ldimCheckBox, True)
+        Me.ldimCheckBox.Location = New System.Drawing.Point(353, 242)
+        Me.ldimCheckBox.Name = "ldimCheckBox"
+        Me.ldimCheckBox.Size = New System.Drawing.Size(70, 17)
+        Me.ldimCheckBox.TabIndex = 69
+        Me.ldimCheckBox.Text = "albl_Ldim"
+        Me.ldimCheckBox.UseVisualStyleBackColor = True
+        '
+        'blockposCheckBox
+        '
+        Me.structuresExtender.SetAttributeName(Me.blockposCheckBox, "blockpos")
+        Me.structuresExtender.SetAttributeTypeName(Me.blockposCheckBox, Nothing)
+        Me.blockposCheckBox.AutoSize = True
+        Me.structuresExtender.SetBindPropertyName(Me.blockposCheckBox, Nothing)
+        Me.blockposCheckBox.Checked = True
+        Me.blockposCheckBox.CheckState = System.Windows.Forms.CheckState.Checked
+        Me.structuresExtender.SetIsFilter(Me.blockposCheckBox, True)
+        Me.blockposCheckBox.Location = New System.Drawing.Point(353, 156)
+        Me.blockposCheckBox.Name = "blockposCheckBox"
+        Me.blockposCheckBox.Size = New System.Drawing.Size(91, 17)
+        Me.blockposCheckBox.TabIndex = 77
+        Me.blockposCheckBox.Text = "albl_blockpos"
+        Me.blockposCheckBox.UseVisualStyleBackColor = True
+        '
+        'lBlockPosInfo
+        '
+        Me.structuresExtender.SetAttributeName(Me.lBlockPosInfo, Nothing)
+        Me.structuresExtender.SetAttributeTypeName(Me.lBlockPosInfo, Nothing)
+        Me.lBlockPosInfo.AutoSize = True
+        Me.structuresExtender.SetBindPropertyName(Me.lBlockPosInfo, Nothing)
+        Me.lBlockPosInfo.Location = New System.Drawing.Point(456, 180)
+        Me.lBlockPosInfo.Name = "lBlockPosInfo"
+        Me.lBlockPosInfo.Size = New System.Drawing.Size(10, 13)
+        Me.lBlockPosInfo.TabIndex = 76
+        Me.lBlockPosInfo.Text = "."
+        '
+        'lEdimInfo
+        '
+        Me.structuresExtender.SetAttributeName(Me.lEdimInfo, Nothing)
+        Me.structuresExtender.SetAttributeTypeName(Me.lEdimInfo, Nothing)
+        Me.lEdimInfo.AutoSize = True
+        Me.structuresExtender.SetBindPropertyName(Me.lEdimInfo, Nothing)
+        Me.lEdimInfo.Location = New System.Drawing.Point(456, 88)
+        Me.lEdimInfo.Name = "lEdimInfo"
+        Me.lEdimInfo.Size = New System.Drawing.Size(10, 13)
+        Me.lEdimInfo.TabIndex = 75
+        Me.lEdimInfo.Text = "."
+        '
+        'blockposTextBox
+        '
+        Me.structuresExtender.SetAttributeName(Me.blockposTextBox, "blockpos")
+        Me.structuresExtender.SetAttributeTypeName(Me.blockposTextBox, "Double")
+        Me.structuresExtender.SetBindPropertyName(Me.blockposTextBox, Nothing)
+        Me.blockposTextBox.Location = New System.Drawing.Point(459, 154)
+        Me.blockposTextBox.Name = "blockposTextBox"
+        Me.blockposTextBox.Size = New System.Drawing.Size(117, 20)
+        Me.blockposTextBox.TabIndex = 74
+        '
+        'edimTextBox
+        '
+        Me.structuresExtender.SetAttributeName(Me.edimTextBox, "edim")
+        Me.structuresExtender.SetAttributeTypeName(Me.edimTextBox, "Double")
+        Me.structuresExtender.SetBindPropertyName(Me.edimTextBox, Nothing)
+        Me.edimTextBox.Location = New System.Drawing.Point(459, 62)
+        Me.edimTextBox.Name = "edimTextBox"
+        Me.edimTextBox.Size = New System.Drawing.Size(117, 20)
+        Me.edimTextBox.TabIndex = 73
+        '
+        'edimCheckBox
+        '
+        Me.structuresExtender.SetAttributeName(Me.edimCheckBox, "edim")
+        Me.structuresExtender.SetAttributeTypeName(Me.edimCheckBox, Nothing)
+        Me.edimCheckBox.AutoSize = True
+        Me.structuresExtender.SetBindPropertyName(Me.edimCheckBox, Nothing)
+        Me.edimCheckBox.Checked = True
+        Me.edimCheckBox.CheckState = System.Windows.Forms.CheckState.Checked
+        Me.structuresExtender.SetIsFilter(Me.edimCheckBox, True)
+        Me.edimCheckBox.Location = New System.Drawing.Point(353, 64)
+        Me.edimCheckBox.Name = "edimCheckBox"
+        Me.edimCheckBox.Size = New System.Drawing.Size(71, 17)
+        Me.edimCheckBox.TabIndex = 72
+        Me.edimCheckBox.Text = "albl_Edim"
+        Me.edimCheckBox.UseVisualStyleBackColor = True
+        '
+        'catalogCheckBox
+        '
+        Me.structuresExtender.SetAttributeName(Me.catalogCheckBox, "Catalog")
+        Me.structuresExtender.SetAttributeTypeName(Me.catalogCheckBox, Nothing)
+        Me.catalogCheckBox.AutoSize = True
+        Me.structuresExtender.SetBindPropertyName(Me.catalogCheckBox, Nothing)
+        Me.catalogCheckBox.Checked = True
+        Me.catalogCheckBox.CheckState = System.Windows.Forms.CheckState.Checked
+        Me.structuresExtender.SetIsFilter(Me.catalogCheckBox, True)
+        Me.catalogCheckBox.Location = New System.Drawing.Point(23, 262)
+        Me.catalogCheckBox.Name = "catalogCheckBox"
+        Me.catalogCheckBox.Size = New System.Drawing.Size(83, 17)
+        Me.catalogCheckBox.TabIndex = 79
+        Me.catalogCheckBox.Text = "albl_catalog"
+        Me.catalogCheckBox.UseVisualStyleBackColor = True
+        Me.catalogCheckBox.Visible = False
+        '
+        'catalogTextBox
+        '
+        Me.structuresExtender.SetAttributeName(Me.catalogTextBox, "Catalog")
+        Me.structuresExtender.SetAttributeTypeName(Me.catalogTextBox, "String")
+        Me.structuresExtender.SetBindPropertyName(Me.catalogTextBox, Nothing)
+        Me.catalogTextBox.Location = New System.Drawing.Point(129, 260)
+        Me.catalogTextBox.Name = "catalogTextBox"
+        Me.catalogTextBox.Size = New System.Drawing.Size(67, 20)
+        Me.catalogTextBox.TabIndex = 78
+        Me.catalogTextBox.Visible = False
+        '
+        'structuresExtender
+        '
+        Me.structuresExtender.SetAttributeName(Me, Nothing)
+        Me.structuresExtender.SetAttributeTypeName(Me, Nothing)
+        '
+        'LiType79_17PropForm
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.BackColor = System.Drawing.SystemColors.Control
+        Me.structuresExtender.SetBindPropertyName(Me, Nothing)
+        Me.ClientSize = New System.Drawing.Size(672, 339)
+        Me.Controls.Add(Me.catalogCheckBox)
+        Me.Controls.Add(Me.catalogTextBox)
+        Me.Controls.Add(Me.blockposCheckBox)
+        Me.Controls.Add(Me.lBlockPosInfo)
+        Me.Controls.Add(Me.lEdimInfo)
+        Me.Controls.Add(Me.blockposTextBox)
+        Me.Controls.Add(Me.edimTextBox)
+        Me.Controls.Add(Me.edimCheckBox)
+        Me.Controls.Add(Me.lLdimInfo)
+        Me.Controls.Add(Me.LdimTextBox)
+        Me.Controls.Add(Me.ldimCheckBox)
+        Me.Controls.Add(Me.btnSelectPartNumber)
+        Me.Controls.Add(Me.partnoTextBox)
+        Me.Controls.Add(Me.partnoCheckBox)
+        Me.Controls.Add(Me.SaveLoad)
+        Me.Controls.Add(Me.OkApplyModifyGetOnOffCancel)
+        Me.Name = "LiType79_17PropForm"
+        Me.Text = "albl_DlgTitleType"
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents OkApplyModifyGetOnOffCancel As Tekla.Structures.Dialog.UIControls.OkApplyModifyGetOnOffCancel
+    Friend WithEvents SaveLoad As Tekla.Structures.Dialog.UIControls.SaveLoad
+    Friend WithEvents partnoCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents partnoTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents btnSelectPartNumber As System.Windows.Forms.Button
+    Friend WithEvents lLdimInfo As System.Windows.Forms.Label
+    Friend WithEvents LdimTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents ldimCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents blockposCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents lBlockPosInfo As System.Windows.Forms.Label
+    Friend WithEvents lEdimInfo As System.Windows.Forms.Label
+    Friend WithEvents blockposTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents edimTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents edimCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents catalogCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents catalogTextBox As System.Windows.Forms.TextBox
+End Class

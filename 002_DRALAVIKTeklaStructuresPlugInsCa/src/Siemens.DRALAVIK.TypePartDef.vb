@@ -1,0 +1,34 @@
+Imports System.Collections.Generic
+Imports System.Drawing
+Imports System.Windows.Forms
+
+''' <summary>
+''' This string must match the full namespace-qualified name of the dialog class.
+''' </summary>
+<Tekla.Structures.Plugins.PluginUserInterface("DRALAVIK.TeklaStructures.PlugIns.Catalog.LiType45PropForm"),
+Tekla.Structures.Plugins.Plugin("DRALAVIK_CATALOG_PART__TYPE_45")>
+Public Class DralavikCatalogPartType45
+    Inherits DralavikCatalogPluginBasePartnoLdimPipeDia
+
+#Region "Construction"
+    '''<summary>
+    ''' Initializes a new instance of the DralavikCatalogPartType45 class.
+    '''</summary>
+    Public Sub New(data As StructuresBaseDataPartNoLdimPipeDia)
+        MyBase.New(data)
+    End Sub
+#End Region
+
+#Region "methods"
+    Public Overrides Function GetLdim() As Double
+        ' DirectCast throws if DimDataDb returns any other database type for this catalogue.
+        Return DirectCast(DimDataDb(data.Catalog), Global.DRALAVIK.Catalog.ThreeD.Database.Database.CustomPart3DdataDB).LiDB_GetType45(data.PartNo, 1).l
+    End Function
+
+    Public Overrides Sub CreatePart(objList As List(Of Tekla.Structures.Model.ModelObject))
+        ' Uses the stored data.dLdim, not a fresh GetLdim call.
+        Li45(data.Catalog, data.PartNo, objList, data.dPipeDia, data.dLdim)
+    End Sub
+#End Region
+
+End Class
