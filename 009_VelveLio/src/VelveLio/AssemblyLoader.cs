@@ -25,7 +25,7 @@ namespace VelveLio
 
     public static class AssemblyLoader
     {
-        public const string TS_Version = "19.1";
+        public const string TS_Version = "21.0";
 
         /// <summary>
         /// Runs when the runtime cannot resolve an assembly. Returning null lets resolution fail
