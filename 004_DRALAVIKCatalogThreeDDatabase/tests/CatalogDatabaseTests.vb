@@ -1,0 +1,69 @@
+Imports DRALAVIK.Catalog.ThreeD.Database
+Imports DRALAVIK.Catalog.ThreeD.Database.Firebird
+Imports Xunit
+
+' The program opens its catalogue from one thread; GetInstance is not made for more.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>Runs against build/catalog.fdb, which setup.sh builds from sql/catalog.sql.</summary>
+Public Class CatalogDatabaseTests
+    Private Shared ReadOnly Property Db As CustomPart3DdataDB
+        Get
+            Return Firebird3DdataDB.GetInstance("2020")
+        End Get
+    End Property
+
+    <Fact>
+    Public Sub ConnectionProbeSucceeds()
+        Assert.Equal(0, Db.Dbok())
+    End Sub
+
+    <Fact>
+    Public Sub TypeRowIsRead()
+        Dim row = Db.LiDB_GetType11("110215")
+        Assert.Equal("110215", row.TypNr)
+        Assert.Equal(450.0, row.e)
+        Assert.Equal("", row.CAT_IMPERIAL)
+    End Sub
+
+    <Fact>
+    Public Sub MissingPartThrowsWithItsNumber()
+        Dim ex = Assert.Throws(Of EPart3DdataDB)(Function() Db.LiDB_GetType11("119999"))
+        Assert.Contains("119999", ex.Message)
+        Dim ex30 = Assert.Throws(Of EPart3DdataDB)(Function() Db.LiDB_GetType30("309999"))
+        Assert.Contains("309999", ex30.Message)
+        Assert.Contains("TYP30", ex30.Message)
+    End Sub
+
+    <Fact>
+    Public Sub TypeNoListGivesBlockPositionAndERanges()
+        Dim list As Object(,) = Db.LiDB_GetTypeNoList("TYPE11", "TYP11", True, True, False)
+        Assert.Equal(2, UBound(list, 2))
+        Assert.Equal("110215", list(0, 0))
+        ' The fourth character 2 gives a travel of 150: block position 0 .. 150, E from e up.
+        Assert.Equal(0, CInt(list(1, 0)))
+        Assert.Equal(150.0, CDbl(list(2, 0)))
+        Assert.Equal(450.0, CDbl(list(3, 0)))
+        Assert.Equal(600.0, CDbl(list(4, 0)))
+        Assert.Null(list(5, 0))
+    End Sub
+
+    <Fact>
+    Public Sub TypeNoListOverTablesJoinsTheirNumbers()
+        Dim list As Object(,) = Db.LiDB_GetTypeNoList("TYPE12, 13 & 14", "TYP12, TYP12_9", True, True, False)
+        Dim numbers = Enumerable.Range(0, UBound(list, 2) + 1).Select(Function(i) CStr(list(0, i))).ToList()
+        Assert.Equal({"120215", "120915", "130315", "140915"}, numbers)
+    End Sub
+
+    <Fact>
+    Public Sub TypeNoListWithLdimGivesLengthRange()
+        Dim list As Object(,) = Db.LiDB_GetTypeNoList("TYPE79..15", "TYP79_15", True, True, True)
+        ' L runs from a third of the smallest Lmax to the largest: 2000 / 3 rounded down.
+        Assert.Equal(666.0, CDbl(list(5, 0)))
+        Assert.Equal(2000.0, CDbl(list(6, 0)))
+        ' Only rows whose Lmax reaches the given L are listed.
+        Dim longer As Object(,) = Db.LiDB_GetTypeNoList("TYPE79..15", "TYP79_15", True, True, True, 2200)
+        Assert.Equal(0, UBound(longer, 2))
+        Assert.Equal("790325", longer(0, 0))
+    End Sub
+End Class
