@@ -1,6 +1,8 @@
-''' <summary>
-''' Holds no data; UnitConverter takes it only as a parameter.
-''' </summary>
-Public Class Database
+Namespace Acad
+    ''' <summary>
+    ''' Holds no data; UnitConverter takes it only as a parameter.
+    ''' </summary>
+    Public Class Database
 
-End Class
+    End Class
+End Namespace

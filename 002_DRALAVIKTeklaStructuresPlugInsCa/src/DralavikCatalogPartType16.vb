@@ -22,7 +22,7 @@ Public Class DralavikCatalogPartType16_15
 
 
     Public Overrides Function GetEdim() As Double
-        Dim typeData As Database.CustomPart3DdataDB.Li16_DB_Data
+        Dim typeData As DRALAVIK.Catalog.ThreeD.DataStructures.TYPE16
         ' CType to CustomPart3DdataDB throws if the catalog's dimension database is another type;
         ' e is the returned edim.
         typeData = CType(modVelvavex4TsDb.DimDataDb(data.Catalog), Database.CustomPart3DdataDB).LiDB_GetType16(data.PartNo)
@@ -58,7 +58,7 @@ Public Class DralavikCatalogPartType16
 
 
     Public Overrides Function GetEdim() As Double
-        Dim typeData As Database.CustomPart3DdataDB.Li16_DB_Data
+        Dim typeData As DRALAVIK.Catalog.ThreeD.DataStructures.TYPE16
         typeData = CType(modVelvavex4TsDb.DimDataDb(data.Catalog), Database.CustomPart3DdataDB).LiDB_GetType16(data.PartNo)
         Return typeData.e
     End Function

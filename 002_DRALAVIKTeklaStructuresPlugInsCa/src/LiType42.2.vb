@@ -1,25 +1,6 @@
 Imports Tekla.Structures.Plugins
 Imports Tekla.Structures.Model
 
-''' <summary>
-''' The interface string must equal the form's full type name, namespace included.
-''' </summary>
-<Plugin("DRALAVIK_CATALOG_PART__TYPE_42")>
-<PluginUserInterface("DRALAVIK.TeklaStructures.PlugIns.Catalog.LiType42PropForm")>
-Public Class DralavikCatalogPartType42
-    Inherits DralavikCatalogPluginBasePartno
-
-    Public Sub New(ByVal data As StructuresBaseDataPartNo)
-        MyBase.New(data)
-    End Sub
-
-
-    Public Overrides Sub CreatePart(objList As List(Of ModelObject))
-        LiType42.Li42(Me.data.Catalog, Me.data.PartNo, objList)
-    End Sub
-
-End Class
-
 Partial Class LiType42PropForm
 
     Public Sub New()

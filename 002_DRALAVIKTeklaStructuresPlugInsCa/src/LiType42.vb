@@ -143,7 +143,7 @@ Module LiType42
         Prof_baru.Insert()
         objs.Add(Prof_baru)
 
-        baru = Operation.CopyObject(Prof_baru, New Vector(0, 0, 0))
+        baru = Operation.CopyObject(Prof_baru, New Tekla.Structures.Geometry3d.Vector(0, 0, 0))
 
         ' 180 / 180 * Math.PI equals π, a half turn, so the copy lies on the opposite side of
         ' the z axis.

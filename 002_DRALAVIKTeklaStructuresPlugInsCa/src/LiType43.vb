@@ -87,7 +87,7 @@ Module LiType43
 
         ' The strap is inserted first because CopyObject needs an existing model object. The
         ' rotation of π radians puts the copy on the opposite side of the z axis.
-        baru = Operation.CopyObject(Prof_baru, New Vector(0, 0, 0))
+        baru = Operation.CopyObject(Prof_baru, New Tekla.Structures.Geometry3d.Vector(0, 0, 0))
         TransformObjFuncs.RotateObjectAboutZ(baru, 180 / 180 * Math.PI)
         objs.Add(baru)
 

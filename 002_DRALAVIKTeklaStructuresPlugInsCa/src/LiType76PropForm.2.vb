@@ -5,7 +5,7 @@ Imports Tekla.Structures.Geometry3d
 Imports Tekla.Structures.Model
 Imports Tekla.Structures.Plugins
 
-Public Class LiType76PropForm
+Partial Public Class LiType76PropForm
 
     Public Overrides ReadOnly Property Typschluessel() As String
         Get

@@ -1,6 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class LiType79_19PropForm
-    Inherits NorleTec.LiPluginFormBase
+    Inherits DRALAVIK.TeklaStructures.PlugIns.Catalog.LiPluginFormBase
 
     'Das Formular überschreibt den Löschvorgang, um die Komponentenliste zu bereinigen.
     <System.Diagnostics.DebuggerNonUserCode()> _
