@@ -82,3 +82,26 @@ Public Class DralavikCatalogPartType16
     End Function
 
 End Class
+
+<Plugin("DRALAVIK_CATALOG_PART__TYPE_16_25")> _
+<PluginUserInterface("DRALAVIK.TeklaStructures.PlugIns.Catalog.LiType16_15PropForm")> _
+Public Class DralavikCatalogPartType16_25
+    Inherits DralavikCatalogPluginBasePartnoEdimBlockPos
+
+    Public Sub New(ByVal data As StructuresBaseDataPartNoEdimBlockPos)
+        MyBase.New(data)
+    End Sub
+
+    Public Overrides Function GetTypschluessel() As String
+        Return "TYPE16..25"
+    End Function
+
+    Public Overrides Function GetEdim() As Double
+        Return CType(modVelvavex4TsDb.DimDataDb(data.Catalog), Database.CustomPart3DdataDB).LiDB_GetType16_25(data.PartNo).e
+    End Function
+
+    Public Overrides Sub CreatePart(ByVal objList As List(Of ModelObject))
+        LiType16.Li16(data.Catalog, data.PartNo, data.dEdim, objList)
+    End Sub
+
+End Class

@@ -464,7 +464,7 @@ End Class
 Public Class StructuresBaseDataPartNoLdimPipeDia
     Inherits StructuresBaseDataPartNoLdim
 
-    <StructuresFieldAttribute("PipeDia")>
+    <StructuresFieldAttribute("PipeDiameter")>
     Public dPipeDia As Double
 
     Sub New()

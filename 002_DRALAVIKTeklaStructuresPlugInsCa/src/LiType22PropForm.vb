@@ -38,3 +38,23 @@ Public Class DralavikCatalogPartType22 : Inherits DralavikCatalogPluginBasePartn
         LiType22.Li22(Me.data.Catalog, Me.data.PartNo, Me.data.dEdim, objList)
     End Sub
 End Class
+
+<Plugin("DRALAVIK_CATALOG_PART__TYPE_21")> _
+<PluginUserInterface("DRALAVIK.TeklaStructures.PlugIns.Catalog.LiType21PropForm")> _
+Public Class DralavikCatalogPartType21 : Inherits DralavikCatalogPluginBasePartnoEdimBlockPos
+    Public Sub New(ByVal data As StructuresBaseDataPartNoEdimBlockPos)
+        MyBase.New(data)
+    End Sub
+
+    Public Overrides Function GetTypschluessel() As String
+        Return "TYPE21"
+    End Function
+
+    Public Overrides Function GetEdim() As Double
+        Return CType(DimDataDb(Me.data.Catalog), DRALAVIK.Catalog.ThreeD.Database.Database.CustomPart3DdataDB).LiDB_GetType21(Me.data.PartNo).e
+    End Function
+
+    Public Overrides Sub CreatePart(objList As List(Of ModelObject))
+        LiType21.Li21(Me.data.Catalog, Me.data.PartNo, Me.data.dEdim, objList)
+    End Sub
+End Class
