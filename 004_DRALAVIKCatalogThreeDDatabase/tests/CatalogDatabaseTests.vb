@@ -20,8 +20,8 @@ Public Class CatalogDatabaseTests
 
     <Fact>
     Public Sub TypeRowIsRead()
-        Dim row = Db.LiDB_GetType11("110215")
-        Assert.Equal("110215", row.TypNr)
+        Dim row = Db.LiDB_GetType11("112215")
+        Assert.Equal("112215", row.TypNr)
         Assert.Equal(450.0, row.e)
         Assert.Equal("", row.CAT_IMPERIAL)
     End Sub
@@ -38,21 +38,21 @@ Public Class CatalogDatabaseTests
     <Fact>
     Public Sub TypeNoListGivesBlockPositionAndERanges()
         Dim list As Object(,) = Db.LiDB_GetTypeNoList("TYPE11", "TYP11", True, True, False)
-        Assert.Equal(2, UBound(list, 2))
-        Assert.Equal("110215", list(0, 0))
+        Assert.Equal(4, UBound(list, 2))
+        Assert.Equal("112215", list(0, 1))
         ' The fourth character 2 gives a travel of 150: block position 0 .. 150, E from e up.
-        Assert.Equal(0, CInt(list(1, 0)))
-        Assert.Equal(150.0, CDbl(list(2, 0)))
-        Assert.Equal(450.0, CDbl(list(3, 0)))
-        Assert.Equal(600.0, CDbl(list(4, 0)))
-        Assert.Null(list(5, 0))
+        Assert.Equal(0, CInt(list(1, 1)))
+        Assert.Equal(150.0, CDbl(list(2, 1)))
+        Assert.Equal(450.0, CDbl(list(3, 1)))
+        Assert.Equal(600.0, CDbl(list(4, 1)))
+        Assert.Null(list(5, 1))
     End Sub
 
     <Fact>
     Public Sub TypeNoListOverTablesJoinsTheirNumbers()
         Dim list As Object(,) = Db.LiDB_GetTypeNoList("TYPE12, 13 & 14", "TYP12, TYP12_9", True, True, False)
         Dim numbers = Enumerable.Range(0, UBound(list, 2) + 1).Select(Function(i) CStr(list(0, i))).ToList()
-        Assert.Equal({"120215", "120915", "130315", "140915"}, numbers)
+        Assert.Equal({"122215", "122915", "133315", "133915", "142915"}, numbers)
     End Sub
 
     <Fact>
@@ -64,6 +64,6 @@ Public Class CatalogDatabaseTests
         ' Only rows whose Lmax reaches the given L are listed.
         Dim longer As Object(,) = Db.LiDB_GetTypeNoList("TYPE79..15", "TYP79_15", True, True, True, 2200)
         Assert.Equal(0, UBound(longer, 2))
-        Assert.Equal("790325", longer(0, 0))
+        Assert.Equal("793225", longer(0, 0))
     End Sub
 End Class

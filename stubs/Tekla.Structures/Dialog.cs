@@ -90,6 +90,7 @@ namespace Tekla.Structures.Dialog
 
         public PluginFormBase()
         {
+            ScriptedUser.Start();
             Localization = new Localization();
             string location = GetType().Assembly.Location;
             if (location != "") Localization.LoadAilFile(Path.ChangeExtension(location, "ail"));

@@ -16,6 +16,8 @@ namespace Tekla.Structures.Model
 
     public class Model
     {
+        public Model() { ScriptedUser.Start(); }
+
         public bool GetConnectionStatus() { return true; }
 
         /// <summary>The model's name is its file's name.</summary>

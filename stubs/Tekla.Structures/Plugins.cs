@@ -109,6 +109,7 @@ namespace Tekla.Structures.Plugins
         /// found or its run fails.</summary>
         internal static bool Run(Component component)
         {
+            ScriptedUser.Start();
             Type t = Find(component.Name);
             if (t == null)
             {
