@@ -60,8 +60,18 @@ namespace Tekla.Structures.Model
             foreach (ModelObject c in Children(o)) Transform(c, m);
         }
 
-        /// <summary>Adds a moved copy of the object and of everything it owns; same owner as the original.</summary>
+        /// <summary>Adds a moved copy of the object and of everything it owns; same owner as the
+        /// original. A copied boolean part whose father was copied with it points at that copy.</summary>
         internal static ModelObject Copy(ModelObject o, Matrix m, int owner)
+        {
+            var copies = new Dictionary<ModelObject, ModelObject>();
+            ModelObject c = Copy(o, m, owner, copies);
+            foreach (BooleanPart b in copies.Values.OfType<BooleanPart>())
+                if (b.Father != null && copies.ContainsKey(b.Father)) b.Father = copies[b.Father];
+            return c;
+        }
+
+        static ModelObject Copy(ModelObject o, Matrix m, int owner, Dictionary<ModelObject, ModelObject> copies)
         {
             ModelObject c = o.CloneObject();
             c.Transform(m);
@@ -69,7 +79,8 @@ namespace Tekla.Structures.Model
             Owner = owner;
             Add(c);
             Owner = saved;
-            foreach (ModelObject child in Children(o)) Copy(child, m, c.Id);
+            copies[o] = c;
+            foreach (ModelObject child in Children(o)) Copy(child, m, c.Id, copies);
             return c;
         }
 

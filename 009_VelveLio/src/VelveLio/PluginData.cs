@@ -160,7 +160,7 @@ namespace VelveLio
 		[StructuresField("P02_Edim")]
 		public double P02_Edim;
 		
-		[StructuresField("P2_BlockPos")]
+		[StructuresField("P02_BlockPos")]
 		public double P02_BlockPos;
 		
 		[StructuresField("P02_Width")]
