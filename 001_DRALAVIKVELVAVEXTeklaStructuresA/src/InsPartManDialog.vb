@@ -558,7 +558,7 @@ Public Class InsPartManDialog
     ''' Returns "2010" unless the program file name or the command line supplies another catalog
     ''' name.
     ''' </summary>
-    Private Function GetCatalog(exeName As String) As String
+    Friend Shared Function GetCatalog(exeName As String) As String
         Dim catalog As String = "2010"
         Dim assemblyName As String = My.Application.Info.AssemblyName
         Dim exePath As String = Environment.GetCommandLineArgs()(0)

@@ -3,7 +3,7 @@ Option Explicit On
 ''' <summary>
 ''' Module-level fields shared by all code in the namespace.
 ''' </summary>
-Module GlobalVars
+Public Module GlobalVars
 
     'Loadgroup Names speichern
     Public StringInRootNameSpace As String = "xx"
@@ -15,6 +15,8 @@ Module GlobalVars
     'Bei Hakenkonstruktionen muß noch abgefragt werden, ob an beiden Seiten Hctrl-Konstruktionen sind, um den Wert für HOEH_DIFF einzusetzen
     'Bei Nichthakenkonstruktionen bei gleicher Höhe oberen Rohrkante mit den LISL-unteren Kante muß HOEH_DIFF bei Kontrolle = 0 geschrieben werden
     Public LiHoehendiff As Double
+
+    Public insertPartManual As Boolean
 
     Public WithType_71_72 As Boolean
 

@@ -4,7 +4,7 @@ Imports Tk = Tekla.Structures
 Imports TkModel = Tekla.Structures.Model
 
 
-Module TransformObjFuncs
+Public Module TransformObjFuncs
 
     ''' <summary>
     ''' Moves the given object itself by (x, y, z); the result of MoveObject is not checked.

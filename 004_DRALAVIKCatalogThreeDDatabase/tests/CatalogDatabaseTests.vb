@@ -38,7 +38,7 @@ Public Class CatalogDatabaseTests
     <Fact>
     Public Sub TypeNoListGivesBlockPositionAndERanges()
         Dim list As Object(,) = Db.LiDB_GetTypeNoList("TYPE11", "TYP11", True, True, False)
-        Assert.Equal(4, UBound(list, 2))
+        Assert.Equal("112115", list(0, 0))
         Assert.Equal("112215", list(0, 1))
         ' The fourth character 2 gives a travel of 150: block position 0 .. 150, E from e up.
         Assert.Equal(0, CInt(list(1, 1)))
