@@ -13,6 +13,8 @@ apt-get install -y -qq mono-complete xvfb firebird3.0-server-core libfbclient2 f
 # Mono's global configuration maps: Debian's libfbclient is that library.
 grep -q 'dll="fbembed"' /etc/mono/config ||
   sed -i 's|</configuration>|\t<dllmap dll="fbembed" target="libfbclient.so.2" />\n</configuration>|' /etc/mono/config
+# The plug-ins in the host and the programs open the catalogue at the same time: shared access.
+sed -i 's/^#* *ServerMode *=.*/ServerMode = SuperClassic/' /etc/firebird/3.0/firebird.conf
 # The embedded engine keeps its lock files here.
 mkdir -p /run/firebird3.0
 mkdir -p "$root/build"

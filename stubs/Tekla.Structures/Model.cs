@@ -16,6 +16,8 @@ namespace Tekla.Structures.Model
 
     public class Model
     {
+        /// <summary>Also starts the scripted user here: test runners load this assembly in more
+        /// than one application domain, and its initializer may have run in another.</summary>
         public Model() { ScriptedUser.Start(); }
 
         public bool GetConnectionStatus() { return true; }

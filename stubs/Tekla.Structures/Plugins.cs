@@ -52,7 +52,8 @@ namespace Tekla.Structures.Plugins
         public static bool IsDefaultValue(double value) { return value == DefaultInt; }
     }
 
-    /// <summary>Finds the [Plugin(name)] class, fills its data object from the component's
+    /// <summary>Finds the [Plugin(name)] class (in the loaded assemblies, else in the DLLs beside the
+    /// program and in the folders of $HOST_PLUGIN_PATH), fills its data object from the component's
     /// attributes, and runs it in the component's frame.</summary>
     internal static class PluginRunner
     {
@@ -63,7 +64,9 @@ namespace Tekla.Structures.Plugins
             Type t = Search(AppDomain.CurrentDomain.GetAssemblies(), name);
             if (t != null || scanned) return t;
             scanned = true;
-            foreach (string dll in Directory.GetFiles(AppDomain.CurrentDomain.BaseDirectory, "*.dll"))
+            var folders = new List<string> { AppDomain.CurrentDomain.BaseDirectory };
+            folders.AddRange((Environment.GetEnvironmentVariable("HOST_PLUGIN_PATH") ?? "").Split(new[] { Path.PathSeparator }, StringSplitOptions.RemoveEmptyEntries));
+            foreach (string dll in folders.Where(Directory.Exists).SelectMany(f => Directory.GetFiles(f, "*.dll")))
             {
                 try { Assembly.LoadFrom(dll); } catch (BadImageFormatException) { } catch (FileLoadException) { }
             }
@@ -109,7 +112,6 @@ namespace Tekla.Structures.Plugins
         /// found or its run fails.</summary>
         internal static bool Run(Component component)
         {
-            ScriptedUser.Start();
             Type t = Find(component.Name);
             if (t == null)
             {

@@ -14,6 +14,9 @@ namespace Tekla.Structures
     {
         static Thread watcher;
 
+        /// <summary>Starts with the host: when the program first uses the host's API (or a Model or
+        /// dialog is made).</summary>
+        [System.Runtime.CompilerServices.ModuleInitializer]
         internal static void Start()
         {
             if (watcher != null || !Console.IsInputRedirected) return;
@@ -45,4 +48,10 @@ namespace Tekla.Structures
             }
         }
     }
+}
+
+namespace System.Runtime.CompilerServices
+{
+    [AttributeUsage(AttributeTargets.Method)]
+    internal sealed class ModuleInitializerAttribute : Attribute { }
 }
