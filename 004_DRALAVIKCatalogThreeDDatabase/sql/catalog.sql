@@ -379,7 +379,7 @@ INSERT INTO DralavikTypes VALUES (5, 'TYPE16..25', 'TYP16_25', 1, 1, 0, 0, 1);
 INSERT INTO DralavikTypes VALUES (6, 'TYPE18', 'TYP18', 1, 1, 0, 0, 1);
 INSERT INTO DralavikTypes VALUES (7, 'TYPE19..[12]7', 'TYP19', 1, 1, 0, 0, 1);
 INSERT INTO DralavikTypes VALUES (8, 'TYPE19..[34]7', 'TYP19_G', 1, 1, 0, 0, 1);
-INSERT INTO DralavikTypes VALUES (9, 'TYPE20.2..', 'TYP202', 0, 0, 0, 0, 1);
+INSERT INTO DralavikTypes VALUES (9, 'TYPE20.2..', 'TYP202', 0, 1, 0, 0, 1);
 INSERT INTO DralavikTypes VALUES (10, 'TYPE20.9..', 'TYP209', 0, 0, 1, 0, 1);
 INSERT INTO DralavikTypes VALUES (11, 'TYPE21', 'TYP21', 1, 1, 0, 0, 1);
 INSERT INTO DralavikTypes VALUES (12, 'TYPE22', 'TYP22', 1, 1, 0, 0, 1);

@@ -92,8 +92,16 @@ namespace Tekla.Structures.Dialog
         {
             ScriptedUser.Start();
             Localization = new Localization();
-            string location = GetType().Assembly.Location;
-            if (location != "") Localization.LoadAilFile(Path.ChangeExtension(location, "ail"));
+            // Where the assembly was loaded from (Location may be a shadow copy).
+            string location = new Uri(GetType().Assembly.CodeBase).LocalPath;
+            Localization.LoadAilFile(Path.ChangeExtension(location, "ail"));
+        }
+
+        /// <summary>The dialog's texts are translated before its own Load handlers run.</summary>
+        protected override void OnLoad(EventArgs e)
+        {
+            Localization.Localize(this);
+            base.OnLoad(e);
         }
 
         IEnumerable<KeyValuePair<Control, string>> Bound()

@@ -1,0 +1,231 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class LiType202PropForm
+    Inherits DRALAVIK.TeklaStructures.PlugIns.Catalog.LiPluginFormBase
+
+    'Das Formular überschreibt den Löschvorgang, um die Komponentenliste zu bereinigen.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Wird vom Windows Form-Designer benötigt.
+    Private components As System.ComponentModel.IContainer
+
+    'Hinweis: Die folgende Prozedur ist für den Windows Form-Designer erforderlich.
+    'Das Bearbeiten ist mit dem Windows Form-Designer möglich.  
+    'Das Bearbeiten mit dem Code-Editor ist nicht möglich.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.OkApplyModifyGetOnOffCancel1 = New Tekla.Structures.Dialog.UIControls.OkApplyModifyGetOnOffCancel()
+        Me.SaveLoad1 = New Tekla.Structures.Dialog.UIControls.SaveLoad()
+        Me.partnoCheckBox = New System.Windows.Forms.CheckBox()
+        Me.edimCheckBox = New System.Windows.Forms.CheckBox()
+        Me.edimTextBox = New System.Windows.Forms.TextBox()
+        Me.lEdimInfo = New System.Windows.Forms.Label()
+        Me.WithBottomConCheckBox = New System.Windows.Forms.CheckBox()
+        Me.WithBottomConTextBox = New System.Windows.Forms.TextBox()
+        Me.partnoTextBox = New System.Windows.Forms.TextBox()
+        Me.btnSelectPartNumber = New System.Windows.Forms.Button()
+        Me.catalogCheckBox = New System.Windows.Forms.CheckBox()
+        Me.catalogTextBox = New System.Windows.Forms.TextBox()
+        Me.SuspendLayout()
+        '
+        'OkApplyModifyGetOnOffCancel1
+        '
+        Me.structuresExtender.SetAttributeName(Me.OkApplyModifyGetOnOffCancel1, Nothing)
+        Me.structuresExtender.SetAttributeTypeName(Me.OkApplyModifyGetOnOffCancel1, Nothing)
+        Me.structuresExtender.SetBindPropertyName(Me.OkApplyModifyGetOnOffCancel1, Nothing)
+        Me.OkApplyModifyGetOnOffCancel1.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.OkApplyModifyGetOnOffCancel1.Location = New System.Drawing.Point(0, 310)
+        Me.OkApplyModifyGetOnOffCancel1.Name = "OkApplyModifyGetOnOffCancel1"
+        Me.OkApplyModifyGetOnOffCancel1.Size = New System.Drawing.Size(672, 29)
+        Me.OkApplyModifyGetOnOffCancel1.TabIndex = 0
+        '
+        'SaveLoad1
+        '
+        Me.structuresExtender.SetAttributeName(Me.SaveLoad1, Nothing)
+        Me.structuresExtender.SetAttributeTypeName(Me.SaveLoad1, Nothing)
+        Me.SaveLoad1.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
+        Me.structuresExtender.SetBindPropertyName(Me.SaveLoad1, Nothing)
+        Me.SaveLoad1.Dock = System.Windows.Forms.DockStyle.Top
+        Me.SaveLoad1.HelpFileType = Tekla.Structures.Dialog.UIControls.SaveLoad.HelpFileTypeEnum.General
+        Me.SaveLoad1.HelpKeyword = ""
+        Me.SaveLoad1.HelpUrl = ""
+        Me.SaveLoad1.Location = New System.Drawing.Point(0, 0)
+        Me.SaveLoad1.Name = "SaveLoad1"
+        Me.SaveLoad1.SaveAsText = ""
+        Me.SaveLoad1.Size = New System.Drawing.Size(672, 43)
+        Me.SaveLoad1.TabIndex = 1
+        Me.SaveLoad1.UserDefinedHelpFilePath = Nothing
+        '
+        'partnoCheckBox
+        '
+        Me.structuresExtender.SetAttributeName(Me.partnoCheckBox, "partno")
+        Me.structuresExtender.SetAttributeTypeName(Me.partnoCheckBox, Nothing)
+        Me.partnoCheckBox.AutoSize = True
+        Me.structuresExtender.SetBindPropertyName(Me.partnoCheckBox, Nothing)
+        Me.structuresExtender.SetIsFilter(Me.partnoCheckBox, True)
+        Me.partnoCheckBox.Location = New System.Drawing.Point(23, 62)
+        Me.partnoCheckBox.Name = "partnoCheckBox"
+        Me.partnoCheckBox.Size = New System.Drawing.Size(81, 17)
+        Me.partnoCheckBox.TabIndex = 29
+        Me.partnoCheckBox.Text = "albl_PartNo"
+        Me.partnoCheckBox.UseVisualStyleBackColor = True
+        '
+        'edimCheckBox
+        '
+        Me.structuresExtender.SetAttributeName(Me.edimCheckBox, "edim")
+        Me.structuresExtender.SetAttributeTypeName(Me.edimCheckBox, Nothing)
+        Me.edimCheckBox.AutoSize = True
+        Me.structuresExtender.SetBindPropertyName(Me.edimCheckBox, Nothing)
+        Me.structuresExtender.SetIsFilter(Me.edimCheckBox, True)
+        Me.edimCheckBox.Location = New System.Drawing.Point(353, 62)
+        Me.edimCheckBox.Name = "edimCheckBox"
+        Me.edimCheckBox.Size = New System.Drawing.Size(71, 17)
+        Me.edimCheckBox.TabIndex = 43
+        Me.edimCheckBox.Text = "albl_Edim"
+        Me.edimCheckBox.UseVisualStyleBackColor = True
+        '
+        'edimTextBox
+        '
+        Me.structuresExtender.SetAttributeName(Me.edimTextBox, "edim")
+        Me.structuresExtender.SetAttributeTypeName(Me.edimTextBox, "Double")
+        Me.structuresExtender.SetBindPropertyName(Me.edimTextBox, Nothing)
+        Me.edimTextBox.Location = New System.Drawing.Point(459, 60)
+        Me.edimTextBox.Name = "edimTextBox"
+        Me.edimTextBox.Size = New System.Drawing.Size(117, 20)
+        Me.edimTextBox.TabIndex = 47
+        '
+        'WithBottomConCheckBox
+        '
+        Me.structuresExtender.SetAttributeName(Me.WithBottomConCheckBox, "WithBottomCon")
+        Me.structuresExtender.SetAttributeTypeName(Me.WithBottomConCheckBox, Nothing)
+        Me.WithBottomConCheckBox.AutoSize = True
+        Me.structuresExtender.SetBindPropertyName(Me.WithBottomConCheckBox, Nothing)
+        Me.structuresExtender.SetIsFilter(Me.WithBottomConCheckBox, True)
+        Me.WithBottomConCheckBox.Location = New System.Drawing.Point(353, 118)
+        Me.WithBottomConCheckBox.Name = "WithBottomConCheckBox"
+        Me.WithBottomConCheckBox.Size = New System.Drawing.Size(100, 17)
+        Me.WithBottomConCheckBox.TabIndex = 44
+        Me.WithBottomConCheckBox.Text = "albl_WithBottomCon"
+        Me.WithBottomConCheckBox.UseVisualStyleBackColor = True
+        '
+        'WithBottomConTextBox
+        '
+        Me.structuresExtender.SetAttributeName(Me.WithBottomConTextBox, "WithBottomCon")
+        Me.structuresExtender.SetAttributeTypeName(Me.WithBottomConTextBox, "Integer")
+        Me.structuresExtender.SetBindPropertyName(Me.WithBottomConTextBox, Nothing)
+        Me.WithBottomConTextBox.Location = New System.Drawing.Point(459, 116)
+        Me.WithBottomConTextBox.Name = "WithBottomConTextBox"
+        Me.WithBottomConTextBox.Size = New System.Drawing.Size(117, 20)
+        Me.WithBottomConTextBox.TabIndex = 48
+        Me.WithBottomConTextBox.Text = "1"
+        '
+        'lEdimInfo
+        '
+        Me.structuresExtender.SetAttributeName(Me.lEdimInfo, Nothing)
+        Me.structuresExtender.SetAttributeTypeName(Me.lEdimInfo, Nothing)
+        Me.lEdimInfo.AutoSize = True
+        Me.structuresExtender.SetBindPropertyName(Me.lEdimInfo, Nothing)
+        Me.lEdimInfo.Location = New System.Drawing.Point(456, 86)
+        Me.lEdimInfo.Name = "lEdimInfo"
+        Me.lEdimInfo.Size = New System.Drawing.Size(10, 13)
+        Me.lEdimInfo.TabIndex = 58
+        Me.lEdimInfo.Text = "."
+        '
+        'partnoTextBox
+        '
+        Me.structuresExtender.SetAttributeName(Me.partnoTextBox, "partno")
+        Me.structuresExtender.SetAttributeTypeName(Me.partnoTextBox, "String")
+        Me.structuresExtender.SetBindPropertyName(Me.partnoTextBox, Nothing)
+        Me.partnoTextBox.Location = New System.Drawing.Point(112, 60)
+        Me.partnoTextBox.Name = "partnoTextBox"
+        Me.partnoTextBox.Size = New System.Drawing.Size(130, 20)
+        Me.partnoTextBox.TabIndex = 64
+        '
+        'btnSelectPartNumber
+        '
+        Me.structuresExtender.SetAttributeName(Me.btnSelectPartNumber, Nothing)
+        Me.structuresExtender.SetAttributeTypeName(Me.btnSelectPartNumber, Nothing)
+        Me.structuresExtender.SetBindPropertyName(Me.btnSelectPartNumber, Nothing)
+        Me.btnSelectPartNumber.Location = New System.Drawing.Point(248, 58)
+        Me.btnSelectPartNumber.Name = "btnSelectPartNumber"
+        Me.btnSelectPartNumber.Size = New System.Drawing.Size(75, 23)
+        Me.btnSelectPartNumber.TabIndex = 65
+        Me.btnSelectPartNumber.Text = "albl_select"
+        Me.btnSelectPartNumber.UseVisualStyleBackColor = True
+        '
+        'catalogCheckBox
+        '
+        Me.structuresExtender.SetAttributeName(Me.catalogCheckBox, "Catalog")
+        Me.structuresExtender.SetAttributeTypeName(Me.catalogCheckBox, Nothing)
+        Me.catalogCheckBox.AutoSize = True
+        Me.structuresExtender.SetBindPropertyName(Me.catalogCheckBox, Nothing)
+        Me.catalogCheckBox.Checked = True
+        Me.catalogCheckBox.CheckState = System.Windows.Forms.CheckState.Checked
+        Me.structuresExtender.SetIsFilter(Me.catalogCheckBox, True)
+        Me.catalogCheckBox.Location = New System.Drawing.Point(23, 261)
+        Me.catalogCheckBox.Name = "catalogCheckBox"
+        Me.catalogCheckBox.Size = New System.Drawing.Size(83, 17)
+        Me.catalogCheckBox.TabIndex = 69
+        Me.catalogCheckBox.Text = "albl_catalog"
+        Me.catalogCheckBox.UseVisualStyleBackColor = True
+        Me.catalogCheckBox.Visible = False
+        '
+        'catalogTextBox
+        '
+        Me.structuresExtender.SetAttributeName(Me.catalogTextBox, "Catalog")
+        Me.structuresExtender.SetAttributeTypeName(Me.catalogTextBox, "String")
+        Me.structuresExtender.SetBindPropertyName(Me.catalogTextBox, Nothing)
+        Me.catalogTextBox.Location = New System.Drawing.Point(129, 259)
+        Me.catalogTextBox.Name = "catalogTextBox"
+        Me.catalogTextBox.Size = New System.Drawing.Size(67, 20)
+        Me.catalogTextBox.TabIndex = 68
+        Me.catalogTextBox.Visible = False
+        '
+        'LiType202PropForm
+        '
+        Me.structuresExtender.SetAttributeName(Me, Nothing)
+        Me.structuresExtender.SetAttributeTypeName(Me, Nothing)
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.BackColor = System.Drawing.SystemColors.Control
+        Me.structuresExtender.SetBindPropertyName(Me, Nothing)
+        Me.ClientSize = New System.Drawing.Size(672, 339)
+        Me.Controls.Add(Me.catalogCheckBox)
+        Me.Controls.Add(Me.catalogTextBox)
+        Me.Controls.Add(Me.btnSelectPartNumber)
+        Me.Controls.Add(Me.partnoTextBox)
+        Me.Controls.Add(Me.WithBottomConTextBox)
+        Me.Controls.Add(Me.WithBottomConCheckBox)
+        Me.Controls.Add(Me.lEdimInfo)
+        Me.Controls.Add(Me.edimTextBox)
+        Me.Controls.Add(Me.edimCheckBox)
+        Me.Controls.Add(Me.partnoCheckBox)
+        Me.Controls.Add(Me.SaveLoad1)
+        Me.Controls.Add(Me.OkApplyModifyGetOnOffCancel1)
+        Me.Name = "LiType202PropForm"
+        Me.Text = "albl_DlgTitleType"
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents OkApplyModifyGetOnOffCancel1 As Tekla.Structures.Dialog.UIControls.OkApplyModifyGetOnOffCancel
+    Friend WithEvents SaveLoad1 As Tekla.Structures.Dialog.UIControls.SaveLoad
+    Friend WithEvents partnoCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents edimCheckBox As CheckBox
+    Friend WithEvents edimTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents lEdimInfo As System.Windows.Forms.Label
+    Friend WithEvents WithBottomConCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents WithBottomConTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents partnoTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents btnSelectPartNumber As Button
+    Friend WithEvents catalogCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents catalogTextBox As System.Windows.Forms.TextBox
+End Class
