@@ -186,8 +186,8 @@ namespace VelveLio
             try
             {
                 string strVersion = Tekla.Structures.TeklaStructuresInfo.GetCurrentProgramVersion();
-                // Only the first TS_Version.Length characters are compared, so "19.1" matches any
-                // host version string that starts with "19.1". A string shorter than that throws
+                // Only the first TS_Version.Length characters are compared, so "21.0" matches any
+                // host version string that starts with "21.0". A string shorter than that throws
                 // here, and the catch below turns it into ExceptionWrongVersion.
                 strVersion = strVersion.Substring(0, TS_Version.Length);
                 if (!strVersion.Equals(TS_Version))
