@@ -188,10 +188,9 @@ namespace Tekla.Structures.Model
             f.Add("rotation=" + Position.Rotation);
             f.Add("plane=" + Position.Plane);
             f.Add("points=" + string.Join(";", Points.Select(ModelStore.Format)));
-            var ch = Points.OfType<ContourPoint>().Where(p => p.Chamfer != null).ToList();
-            if (ch.Count > 0)
-                f.Add("chamfers=" + string.Join(";", Points.Select(p => p is ContourPoint && ((ContourPoint)p).Chamfer != null
-                    ? ((ContourPoint)p).Chamfer.Type + "," + ModelStore.Number(((ContourPoint)p).Chamfer.X) + "," + ModelStore.Number(((ContourPoint)p).Chamfer.Y) : "")));
+            if (Contour.Any(p => p.Chamfer != null))
+                f.Add("chamfers=" + string.Join(";", Contour.Select(p => p.Chamfer == null ? ""
+                    : p.Chamfer.Type + "," + ModelStore.Number(p.Chamfer.X) + "," + ModelStore.Number(p.Chamfer.Y))));
         }
 
         internal override void Read(Dictionary<string, string> f)
