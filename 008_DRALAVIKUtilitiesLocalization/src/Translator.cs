@@ -98,7 +98,8 @@ namespace DRALAVIK.Utilities.Localization
                             ErrorMsgbox("Tekla.Structures.DRALAVIK.Translator:\n\nNo translation will be performed, because Translator can't be intialized due to exception: \n\n" + exception.ToString());
                         // Pauses only when a debugger is attached; otherwise execution continues
                         // and callers still get text back.
-                        Debugger.Break();
+                        if (Debugger.IsAttached)
+                            Debugger.Break();
                     }
                 }
                 catch (Exception exception)
