@@ -67,11 +67,11 @@ namespace VelveLio
 
             //Create source and target system
 			CoordinateSystem src = 
-                new CoordinateSystem(RotPoint, new Vector(x0), new
-                    Vector(y0));
+                new CoordinateSystem(RotPoint, new Vector(x0 - RotPoint), new
+                    Vector(y0 - RotPoint));
             CoordinateSystem tgt = 
-                new CoordinateSystem(RotPoint, new Vector(xt), new
-                    Vector(yt));
+                new CoordinateSystem(RotPoint, new Vector(xt - RotPoint), new
+                    Vector(yt - RotPoint));
 
 
             //Copy Object
