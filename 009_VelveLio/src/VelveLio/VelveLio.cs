@@ -29,6 +29,8 @@ namespace VelveLio
             }
         }
 
+        private Point _PickedOrigin = new Point(0, 0, 0);
+
         private PluginData _Data;
 
         private PluginData Data
@@ -98,6 +100,7 @@ namespace VelveLio
             {
                 // DefineInput supplies exactly one picked point, which is always at index 0.
                 Point P1 = (Point)Input[0].GetInput();
+                _PickedOrigin = P1;
 
                 if ((Data.P01_PartNumber != null) && (Data.P01_PartNumber != ""))
                 {
@@ -267,9 +270,9 @@ namespace VelveLio
 
         /// <summary>
         /// Creates one catalogue part as a component, then places it. The component is always
-        /// inserted at the global origin, turned there, and only then moved to InsertPoint. The
-        /// rotations pivot about the origin, so moving first would swing the part away from the
-        /// picked offset.
+        /// inserted at the global origin, turned there, and only then moved to the picked point
+        /// plus InsertPoint. The rotations pivot about the origin, so moving first would swing the
+        /// part away from the picked offset.
         /// </summary>
         private void CreateDralavikPart(string PartNumber, Object Edim, Object BlockPos, Object Ldim, string Material, Point InsertPoint, int Ori, int Rot90, int BotCon)
         {
@@ -369,9 +372,9 @@ namespace VelveLio
                                 break;
                         }
 
-                        // Moves by the full offset vector. Because the part sits at the origin,
-                        // this is the same as placing it at InsertPoint.
-                        TransformObjects.MoveObject(Component1, TransPoint.X, TransPoint.Y, TransPoint.Z);
+                        // Moves by the picked point plus the full offset vector. Because the part
+                        // sits at the origin, this places it at InsertPoint relative to the picked point.
+                        TransformObjects.MoveObject(Component1, _PickedOrigin.X + TransPoint.X, _PickedOrigin.Y + TransPoint.Y, _PickedOrigin.Z + TransPoint.Z);
                     }
                     else
                     {
