@@ -54,8 +54,8 @@ Public Class VELVAVEX
             p1_p2 = p1_p2 + RotPoint
             p2_p2 = p2_p2 + RotPoint
 
-            Dim origCoordinateSystem As New CoordinateSystem(RotPoint, New Vector(p1), New Vector(p2))
-            Dim copiedCoordinateSystem As New CoordinateSystem(RotPoint, New Vector(p1_p2), New Vector(p2_p2))
+            Dim origCoordinateSystem As New CoordinateSystem(RotPoint, New Vector(p1 - RotPoint), New Vector(p2 - RotPoint))
+            Dim copiedCoordinateSystem As New CoordinateSystem(RotPoint, New Vector(p1_p2 - RotPoint), New Vector(p2_p2 - RotPoint))
 
             Dim cp As ModelObject
             cp = Operations.Operation.CopyObject(mo, origCoordinateSystem, copiedCoordinateSystem)
