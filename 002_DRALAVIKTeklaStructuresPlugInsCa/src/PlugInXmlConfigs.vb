@@ -1,4 +1,4 @@
-Module myxx
+Module PlugInXmlConfigs
     ''' <summary>
     ''' These module fields are shared by the whole program and are Nothing until assigned.
     ''' </summary>
