@@ -75,14 +75,14 @@ namespace VelveLio
 
 
             //Copy Object
-			ModelObject A = Operation.CopyObject((ModelObject)mo, src, tgt);
+			ModelObject A = Operation.CopyObject(mo, src, tgt);
 			//Cast ModelObject to Component
 			Component A_ = A as Component;
 			//Check if not null
 			if (A_ != null)
 			{
 				//Delete original model object
-				((ModelObject)mo).Delete();
+				mo.Delete();
 				//Set variable to rotated Component
 				mo = A_;
 			}
