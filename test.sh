@@ -3,4 +3,5 @@
 set -euo pipefail
 cd "$(dirname "$0")"
 export MONO_IOMAP=all
-xvfb-run -a dotnet test DRALAVIK.sln
+dotnet build DRALAVIK.sln
+xvfb-run -a dotnet test --no-build DRALAVIK.sln
