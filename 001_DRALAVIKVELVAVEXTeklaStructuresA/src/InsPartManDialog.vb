@@ -75,9 +75,9 @@ Public Class InsPartManDialog
     ''' Rebuilds the dimension fields and the part number list for the newly selected type.
     ''' </summary>
     Private Sub cbType_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbType.SelectedIndexChanged
+        Dim PrevState As Boolean = DimChanging
         Try
             lBlockPosInfo.Text = "" : lEdimInfo.Text = "" : lLdimInfo.Text = ""
-            Dim PrevState As Boolean = DimChanging
             ' Set while the boxes are cleared and refilled, so no range check is scheduled; the
             ' previous value is put back at the end.
             DimChanging = True
@@ -160,6 +160,7 @@ Public Class InsPartManDialog
             DimChanging = PrevState
         Catch ex As Exception
             Logger.ShowExceptionMessage(Translator.Translate("albl_ErrorCbBoxPartNo"), ex)
+            DimChanging = PrevState
         End Try
     End Sub
 
@@ -517,8 +518,8 @@ Public Class InsPartManDialog
                 v = CType(tbEdim.Text, Double)
 
                 'Prüfen ob Wert kleiner als erlaubtes Minimum ist und ggf. den eingegebenen Wert korrigieren
-                If (CType(tbEdim.Text, Double) < CType(mydata_array(3, mydata_array_idx), Double)) Then
-                    tbEdim.Text = CStr(CType(mydata_array(3, mydata_array_idx), Double))
+                If (CType(tbEdim.Text, Double) < Math.Min(CType(mydata_array(3, mydata_array_idx), Double), CType(mydata_array(4, mydata_array_idx), Double))) Then
+                    tbEdim.Text = CStr(Math.Min(CType(mydata_array(3, mydata_array_idx), Double), CType(mydata_array(4, mydata_array_idx), Double)))
                     Beep()
                     MsgBox(String.Format(Translator.Translate("albl_Input_value_less_than_allowed_minimum"), Translator.Translate("albl_EdimLong")), MsgBoxStyle.Critical Or MsgBoxStyle.SystemModal)
                 End If
@@ -540,9 +541,8 @@ Public Class InsPartManDialog
                     v = CType(mydata_array(3, mydata_array_idx), Double) - CType(tbEdim.Text, Double)
                 End If
 
-                ' The block position written back is always the E dimension minus row 3, e.g. 150
-                ' - 100 = 50, and only when that is not negative.
-                v = CType(tbEdim.Text, Double) - CType(mydata_array(3, mydata_array_idx), Double)
+                ' The block position written back is the distance of the E dimension from row 3,
+                ' e.g. 150 - 100 = 50, and only when that is not negative.
                 If (0.0 <= v) Then
                     tbBlockPos.Text = CStr(v)
                 End If
