@@ -204,11 +204,8 @@ Public MustInherit Class DralavikCatalogPluginBasePartno
                         For i As Integer = 1 To objList.Count - 1
                             Dim bp As New TSM.BooleanPart()
                             bp.Type = TSM.BooleanPart.BooleanTypeEnum.BOOLEAN_ADD
-                            ' Each boolean's father is the previous boolean part. The first
-                            ' one's father is objList(0).
+                            ' Every boolean's father is objList(0).
                             bp.Father = prev
-
-                            prev = bp
 
                             Dim p As TSM.Part = TryCast(objList(i), TSM.Part)
                             If (IsNothing(p)) Then
@@ -549,7 +546,9 @@ Public MustInherit Class DralavikCatalogPluginBasePartnoEdimBotCon
             Return False
         End If
 
-        data.bWithBottomCon = 1
+        If IsDefaultValue(data.bWithBottomCon) Then
+            data.bWithBottomCon = 1
+        End If
 
         Return True
     End Function
