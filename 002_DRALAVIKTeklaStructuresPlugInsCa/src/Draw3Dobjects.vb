@@ -43,7 +43,7 @@ Module Draw3Dobjects
         TaperedRodprf = Nothing
 
         ' Skips the catalog scan once the cached prefixes are filled.
-        If fDRALAVIK_CYL_ProfileNameStart <> "" And fDRALAVIK_CYL_ProfileNameStart <> "" And fDRALAVIK_TaperedCYL_ProfileNameStart <> "" Then Exit Sub
+        If fDRALAVIK_CP_ProfileNameStart <> "" And fDRALAVIK_CYL_ProfileNameStart <> "" And fDRALAVIK_TaperedCYL_ProfileNameStart <> "" Then Exit Sub
 
         ' Each type and subtype is passed as a raw enum cast. The three ByRef items receive the
         ' first matching parametric profile of each kind.
