@@ -55,7 +55,7 @@ Public Class LiKonstanthängerPluginFormBase
                 If orig_bpos <= bposResult And bposResult <= OB_DIM Then
                     ' This is the inverse of the edim formula. With E_DIM 300 and block position
                     ' 50, edim becomes 350.
-                    edimResult = euot + bposResult
+                    edimResult = euot + (bposResult - orig_bpos)
                     SetAttributeValue(refedimTextBox, edimResult)
                 End If
             Catch
