@@ -55,7 +55,7 @@ Public Class LiKonstantstützePluginFormBase
                 If orig_bpos <= bposResult And bposResult <= OB_DIM Then
                     ' This is the inverse of the edim formula. With TOP_CON 400 and block position
                     ' 50, edim becomes 350.
-                    edimResult = euot - bposResult
+                    edimResult = euot - (bposResult - orig_bpos)
                     SetAttributeValue(refedimTextBox, edimResult)
                 End If
             Catch
