@@ -82,7 +82,11 @@ Module LiType12
             Dim objList_X_12 As New List(Of Tekla.Structures.Model.ModelObject)
             ' Li_12_oese turns and shifts every object in the list it gets, which is why this call
             ' gets a fresh list.
-            Li12_internal(strCatalog, strLiArtikel_SP, TypeData12_9.w + TypeData12_9.y, ManualInsert, objList_X_12) 'Type 12
+            If GlobalVars.WithType_71_72 Then
+                Li_12_oese(strCatalog, strLiArtikel_SP, 1, ManualInsert, objList_X_12) 'Type 12
+            Else
+                Li12_internal(strCatalog, strLiArtikel_SP, TypeData12_9.w + TypeData12_9.y, ManualInsert, objList_X_12) 'Type 12
+            End If
             TransformObjFuncs.MoveObjects(objList_X_12, 0, 0, -Li_12_offset)
             objList.AddRange(objList_X_12)
 
