@@ -236,7 +236,7 @@ Module LiType41
         ContourCorner2 = New ContourPoint(New Point(Corner(3).x, Corner(3).y, Corner(3).z), Nothing)
         ContourCorner3 = New ContourPoint(New Point(Corner(4).x, Corner(4).y, Corner(4).z), Nothing)
         ContourCorner4 = New ContourPoint(New Point(Corner(5).x, Corner(5).y, Corner(5).z), Nothing)
-        ContourCorner5 = New ContourPoint(New Point(Corner(6).x, Corner(6).y, Corner(6).z), New Chamfer(R1, 0, Chamfer.ChamferTypeEnum.CHAMFER_ROUNDING))
+        ContourCorner5 = New ContourPoint(New Point(Corner(6).x, Corner(6).y, Corner(6).z), New Chamfer(R1, 0, Chamfer.ChamferTypeEnum.CHAMFER_ARC_POINT))
         ContourCorner6 = New ContourPoint(New Point(Corner(7).x, Corner(7).y, Corner(7).z), New Chamfer(RA / 2, 0, Chamfer.ChamferTypeEnum.CHAMFER_ARC_POINT))
 
         ContourObjectMasterPlate = New ContourPlate()
