@@ -62,6 +62,7 @@ Friend Module LiType45
 
         Part1 = DirectCast(Tekla.Structures.Model.Operations.Operation.CopyObject(PolyBeam1, New Tekla.Structures.Geometry3d.Vector(0, 0, 0)), Tekla.Structures.Model.Part)
         RotateObjectAboutZ(Part1, System.Math.PI)
+        objs.Add(Part1)
         ' This bolt pair sits at y = -LiBreiteEing/2 and +LiBreiteEing/2, so it follows the
         ' caller's width, while the strap outline uses Type45.l.
         Koordinaten(0).x = -Type45.y / 2
