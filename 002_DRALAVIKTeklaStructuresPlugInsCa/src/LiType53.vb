@@ -388,8 +388,7 @@ Module LiType53
         objs.Add(P)
 
         P = Draw3Dobjects.PlaZyl(beamXY_DimPnt(0), beamXY_DimPnt(1), typ53.c)
-        Call TransformObjFuncs.RotateObjectAboutZ(P, System.Math.PI)
-        Call TransformObjFuncs.MoveObject(P, beamXY_DimPnt(5).x, beamXY_DimPnt(5).y, beamXY_DimPnt(5).z)
+        Call TransformObjFuncs.MoveObject(P, 0, typ53.B, 0)
         Call TransformObjFuncs.MoveObject(P, P2_x.x, P2_x.y, P2_x.z)
         objs.Add(P)
 
@@ -415,8 +414,7 @@ Module LiType53
         objs.Add(P)
 
         P = Draw3Dobjects.PlaZyl(beamXY_DimPnt(0), beamXY_DimPnt(1), typ53.F)
-        Call TransformObjFuncs.RotateObjectAboutZ(P, System.Math.PI)
-        Call TransformObjFuncs.MoveObject(P, beamXY_DimPnt(5).x, beamXY_DimPnt(5).y, beamXY_DimPnt(5).z)
+        Call TransformObjFuncs.MoveObject(P, 0, typ53.B, 0)
         Call TransformObjFuncs.MoveObject(P, P2_x.x, P2_x.y, P2_x.z)
         objs.Add(P)
         '
