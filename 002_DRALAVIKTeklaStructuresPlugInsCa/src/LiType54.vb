@@ -108,14 +108,14 @@ Module LiType54
         Dim S2 As Double = Math.Sin(s)
         '**********************************************
         '**********************************************
-        P(0).x = R.l / 2
+        P(0).x = 0
         P(0).y = LiRohrDM / 2 * c
         P(0).z = LiRohrDM / 2 * S2
         '   -----------------------------
-        P(1).x = R.l / 2
+        P(1).x = 0
         P(1).y = x * c
         P(1).z = x * S2
-        P(2).x = R.l / 2
+        P(2).x = 0
         P(2).y = 0
         P(2).z = -x
         '   -----------------------------
@@ -287,7 +287,7 @@ Module LiType54
         RotateObjectsAboutZ(schnellspan_spiegelobj, Math.PI)
         objs.AddRange(schnellspan_spiegelobj)
 
-        strLiArtikel = Left((LiArtikelBez), 4) & "1" & Mid(strLiArtikel, 6, 1)   ' Abstandsrohrschellen
+        strLiArtikel = Left((LiArtikelBez), 4) & "1" & Mid(LiArtikelBez, 6, 1)   ' Abstandsrohrschellen
         Li_54_19a(strCatalog, strLiArtikel, objs)
 
     End Sub
@@ -362,6 +362,7 @@ Module LiType54
             RotateObjectsAboutX(schnellspan_spiegelobj, (90 / 360) * 2 * Math.PI)
             MoveObjects(schnellspan_spiegelobj, 0, pos42_Ref.y, 0)
         End If
+        objs.AddRange(schnellspan_spiegelobj)
         strLiArtikel = LiArtikelBez '   = Abstandsrohrschellen
         '   ----------------------
         P(0).x = -R.l / 2
