@@ -79,13 +79,15 @@ Module LiType71
             '------ Oben und unten ------
             For j = 0 To 1
                 '---- Kaltschweissplatte ----
-                offsetVector.x = 0
-                offsetVector.y = -resType71.a1 / 2
-                offsetVector.z = 0
-                Obj = Draw3Dobjects.PlaSurProj(4, Points, Points(4).z - Points(0).z, Tekla.Structures.Model.Position.DepthEnum.FRONT, Tekla.Structures.Model.Position.RotationEnum.TOP)
-                TransformObjFuncs.RotateObjectAboutZ(Obj, j * 180 * (Math.PI / 180))
-                TransformObjFuncs.MoveObject(Obj, offsetVector.x, (1 - j * 2) * offsetVector.y, offsetVector.z)
-                objs.Add(Obj)
+                If i = 0 Then
+                    offsetVector.x = 0
+                    offsetVector.y = -resType71.a1 / 2
+                    offsetVector.z = 0
+                    Obj = Draw3Dobjects.PlaSurProj(4, Points, Points(4).z - Points(0).z, Tekla.Structures.Model.Position.DepthEnum.FRONT, Tekla.Structures.Model.Position.RotationEnum.TOP)
+                    TransformObjFuncs.RotateObjectAboutZ(Obj, j * 180 * (Math.PI / 180))
+                    TransformObjFuncs.MoveObject(Obj, offsetVector.x, (1 - j * 2) * offsetVector.y, offsetVector.z)
+                    objs.Add(Obj)
+                End If
                 '---- Fundamentplatte ----
                 offsetVector.x = (-0.5 * resType71.ANZ + 0.5 + i) * resType71.n
                 offsetVector.y = -resType71.a / 2
