@@ -27,10 +27,11 @@ Partial Class LiTypePropFormPartnoEdimBlockpos
         '
         'blockposCheckBox
         '
-        Me.structuresExtender.SetAttributeName(Me.blockposCheckBox, Nothing)
+        Me.structuresExtender.SetAttributeName(Me.blockposCheckBox, "blockpos")
         Me.structuresExtender.SetAttributeTypeName(Me.blockposCheckBox, Nothing)
         Me.blockposCheckBox.AutoSize = True
         Me.structuresExtender.SetBindPropertyName(Me.blockposCheckBox, Nothing)
+        Me.structuresExtender.SetIsFilter(Me.blockposCheckBox, True)
         Me.blockposCheckBox.Location = New System.Drawing.Point(353, 132)
         Me.blockposCheckBox.Name = "blockposCheckBox"
         Me.blockposCheckBox.Size = New System.Drawing.Size(106, 17)
