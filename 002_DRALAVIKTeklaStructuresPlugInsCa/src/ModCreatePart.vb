@@ -53,13 +53,13 @@ Friend Module ModCreatePart
                     ' Ori = 1 flips the part 180° about X, and Rot90 = 1 adds a quarter turn about
                     ' Z. Other values leave it unturned.
                     If Ori = 1 Then
-                        TransformObjFuncs.RotateObjectAboutX(BoltComponent, Math.PI)
+                        TransformObjFuncs.RotateObjectAboutX(BoltComponent, System.Math.PI)
                     End If
                     If Rot90 = 1 Then
-                        TransformObjFuncs.RotateObjectAboutZ(BoltComponent, Math.PI / 2)
+                        TransformObjFuncs.RotateObjectAboutZ(BoltComponent, System.Math.PI / 2)
                     End If
 
-                    Dim InsP As Point = InsertPoint
+                    Dim InsP As Point = New Point(InsertPoint)
 
                     ' Part numbers starting with "61" in upright orientation are lowered by Edim,
                     ' so insert Z 500 with Edim 40 gives 460. A part number shorter than 2
