@@ -158,12 +158,13 @@ Namespace My
             If (System.IO.File.Exists(m_GlobalConfigFile)) Then
                 Try
                     Dim aSerializer As New System.Xml.Serialization.XmlSerializer(GetType(ClsVelvavex4AcadGlobalXmlConfig))
-                    Dim aStream As New System.IO.FileStream(m_GlobalConfigFile, IO.FileMode.Open)
-                    Dim aReader As New System.Xml.XmlTextReader(aStream)
-                    ' Keeps the reader from fetching external resources the document refers to.
-                    aReader.XmlResolver = Nothing
-                    m_GlobalConfig = CType(aSerializer.Deserialize(aReader), ClsVelvavex4AcadGlobalXmlConfig)
-                    aReader.Close()
+                    Using aStream As New System.IO.FileStream(m_GlobalConfigFile, IO.FileMode.Open, IO.FileAccess.Read)
+                        Dim aReader As New System.Xml.XmlTextReader(aStream)
+                        ' Keeps the reader from fetching external resources the document refers to.
+                        aReader.XmlResolver = Nothing
+                        m_GlobalConfig = CType(aSerializer.Deserialize(aReader), ClsVelvavex4AcadGlobalXmlConfig)
+                        aReader.Close()
+                    End Using
                 Catch x As Exception
                     Logger.LogAndPrint(x)
                     Logger.ShowExceptionMessage(x)
@@ -183,11 +184,12 @@ Namespace My
             If (System.IO.File.Exists(m_UserConfigFile)) Then
                 Try
                     Dim aSerializer As New System.Xml.Serialization.XmlSerializer(GetType(ClsVelvavex4AcadUserXmlConfig))
-                    Dim aStream As New System.IO.FileStream(m_UserConfigFile, IO.FileMode.Open)
-                    Dim aReader As New System.Xml.XmlTextReader(aStream)
-                    aReader.XmlResolver = Nothing
-                    m_UserConfig = CType(aSerializer.Deserialize(aReader), ClsVelvavex4AcadUserXmlConfig)
-                    aReader.Close()
+                    Using aStream As New System.IO.FileStream(m_UserConfigFile, IO.FileMode.Open)
+                        Dim aReader As New System.Xml.XmlTextReader(aStream)
+                        aReader.XmlResolver = Nothing
+                        m_UserConfig = CType(aSerializer.Deserialize(aReader), ClsVelvavex4AcadUserXmlConfig)
+                        aReader.Close()
+                    End Using
                 Catch x As Exception
                     Logger.LogAndPrint(x)
                     Logger.ShowExceptionMessage(x)
