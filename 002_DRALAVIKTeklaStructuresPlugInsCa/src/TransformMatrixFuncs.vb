@@ -130,14 +130,14 @@ Module TransformMatrixFuncs
         GetXRotationMatrix(m2, alpha)              'm2 = RotX
         ' Output alternates between m1 and m3 because MultMatrix clears its result before reading
         ' the inputs.
-        MultMatrix(m3, m2, m1)                     'm3 = m2 * m1
+        MultMatrix(m3, m1, m2)                     'm3 = m2 * m1
         GetYRotationMatrix(m2, beta)               'm2 = RotY
-        MultMatrix(m1, m2, m3)                     'm1 = m2 * m3
+        MultMatrix(m1, m3, m2)                     'm1 = m2 * m3
         GetZRotationMatrix(m2, phi)                'm2 = RotZ
-        MultMatrix(m3, m2, m1)                     'm3 = m2 * m1
+        MultMatrix(m3, m1, m2)                     'm3 = m2 * m1
         'schieben in den Drehpunkt
         GetTranslationMatrix(m2, x, y, z)          'm2 = Verschiebung in den Drehpunkt
-        MultMatrix(m1, m2, m3)                     '(hier Darstellung) m1 = m2 * m3
+        MultMatrix(m1, m3, m2)                     '(hier Darstellung) m1 = m2 * m3
 
 
         Dim i, j As Integer
