@@ -63,6 +63,8 @@ Module geometriccalcs
         Y1 = Math.nmWurzel(Math.nmQuadrat(r) - Math.nmQuadrat(X1 - m)) + n
         y2 = Math.nmWurzel(Math.nmQuadrat(r) - Math.nmQuadrat(x2 - m)) + n
 
+        calc_schnittpunkte = True
+
     End Function
 
 End Module
