@@ -29,7 +29,7 @@ Module LiType36
         LiArtikel36 = DimDataDb(strCatalog).LiDB_GetType36(strLiArtikel)
 
         If LiEMass = 0 Then LiEMass = LiArtikel36.e
-        LiRohrDM = LiArtikel36.DA
+        If LiRohrDM = 0 Then LiRohrDM = LiArtikel36.DA
 
         g = (LiArtikel36.DA - LiRohrDM) / 2
         ' l is how much shorter the support is than the catalog e. h and H8 shrink by it, so e =
