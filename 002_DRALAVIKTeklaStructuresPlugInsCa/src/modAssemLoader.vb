@@ -28,7 +28,8 @@ Public Module modAssemLoader
         Dim IsKnownAssembly As Boolean
 
         Dim strDebugMsg As String
-        Dim RegKey As Microsoft.Win32.RegistryKey
+        Dim RegKey As Microsoft.Win32.RegistryKey = Nothing
+        Dim RegRoot As Microsoft.Win32.RegistryKey = Nothing
 
         Dim strNames As String
         Dim i3 As Integer
@@ -116,6 +117,7 @@ Public Module modAssemLoader
 
             ' The version subkey sits under the root key, and its paths are appended after the
             ' shared ones, so shared folders are searched first.
+            RegRoot = RegKey
             RegKey = RegKey.OpenSubKey(strTsVer)
 
             If Not IsNothing(RegKey) Then
@@ -182,6 +184,9 @@ Public Module modAssemLoader
         Catch ex As Exception
             MsgBox(ex.ToString, MsgBoxStyle.SystemModal)
             Return Nothing
+        Finally
+            If RegRoot IsNot Nothing Then RegRoot.Close()
+            If RegKey IsNot Nothing Then RegKey.Close()
         End Try
 
     End Function
