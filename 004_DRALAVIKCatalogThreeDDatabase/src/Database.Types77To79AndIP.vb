@@ -61,7 +61,7 @@ Partial Module Database
         Public Function LiDB_GetType78(ByVal strArtNo As String, ByVal CurrentFlangeWidth As Double) As DataStructures.TYPE78
 
             Dim strSQL78 As String
-            strSQL78 = strSqlSelect(strArtNo) & " and ((b_Beam*1) >= " & CurrentFlangeWidth & ")"
+            strSQL78 = strSqlSelect(strArtNo) & " and ((b_Beam*1) >= " & CurrentFlangeWidth.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
             Dim MinFlxWidth As New DataStructures.TYPE78
             MinFlxWidth.B = 99999
 
@@ -124,7 +124,7 @@ Partial Module Database
         Public Function LiDB_GetType79_11(ByVal strArtNo As String, ByVal CurrentLdim As Double) As DataStructures.TYPE79_11
 
             Dim strSQL As String
-            strSQL = strSqlSelect(strArtNo) & " and ((Lmax*1) >= " & CurrentLdim & ")"
+            strSQL = strSqlSelect(strArtNo) & " and ((Lmax*1) >= " & CurrentLdim.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
             Dim FoundMatch As New DataStructures.TYPE79_11
             FoundMatch.Lmax = 999999
 
@@ -177,7 +177,7 @@ Partial Module Database
         Public Function LiDB_GetType79_15(ByVal strArtNo As String, ByVal CurrentLdim As Double) As DataStructures.TYPE79_15
 
             Dim strSQL As String
-            strSQL = strSqlSelect(strArtNo) & " and ((Lmax*1) >= " & CurrentLdim & ")"
+            strSQL = strSqlSelect(strArtNo) & " and ((Lmax*1) >= " & CurrentLdim.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
             Dim FoundMatch As New DataStructures.TYPE79_15
             FoundMatch.Lmax = 9999999
 
@@ -232,7 +232,7 @@ Partial Module Database
         Public Function LiDB_GetType79_19(ByVal strArtNo As String, ByVal CurrentLdim As Double) As DataStructures.TYPE79_19
 
             Dim strSQL As String
-            strSQL = strSqlSelect(strArtNo) & " and ( Lmax >= " & CurrentLdim & ")"
+            strSQL = strSqlSelect(strArtNo) & " and ( Lmax >= " & CurrentLdim.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
             Dim MinNpsRange As New DataStructures.TYPE79_19
             MinNpsRange.Lmax = 999999
 
@@ -330,7 +330,7 @@ Partial Module Database
         Public Function LiDB_GetType79_34_39(ByVal strArtNo As String, ByVal CurrentLdim As Double) As DataStructures.TYPE79_34_39
 
             Dim strSQL As String
-            strSQL = strSqlSelect(strArtNo) & " and ((L*1) >= " & CurrentLdim & ")" '<ºººall numbers here must be *1 because they are stored as string
+            strSQL = strSqlSelect(strArtNo) & " and ((L*1) >= " & CurrentLdim.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")" '<ºººall numbers here must be *1 because they are stored as string
             Dim FoundMatch As New DataStructures.TYPE79_34_39
             FoundMatch.l = 999999
 
