@@ -57,43 +57,47 @@ Partial Public Module Database
                         SelStr = SelStr & ", " + SqlRound("(min(Lmax) / 3)") + " as L_min,  " + SqlRound("max(Lmax)") + " as L_max"
                         ' Ldim keeps its default of -1 when the caller gives none, so every
                         ' non-negative Lmax passes.
-                        WhereClauseStr = "where Lmax >= " & Ldim
+                        WhereClauseStr = "where Lmax >= " & Ldim.ToString(System.Globalization.CultureInfo.InvariantCulture)
                     ElseIf strLiType = "TYPE79..11" Then
                         SelStr = SelStr & ", " + SqlRound("(min(Lmax) / 3)") + " as L_min,  " + SqlRound("max(Lmax)") + " as L_max"
-                        WhereClauseStr = "where Lmax >= " & Ldim
+                        WhereClauseStr = "where Lmax >= " & Ldim.ToString(System.Globalization.CultureInfo.InvariantCulture)
                     ElseIf strLiType = "TYPE79..[12]7" Then
                         SelStr = SelStr & ", " + SqlRound("(min(Lmax) / 3)") + " as L_min,  " + SqlRound("max(Lmax)") + " as L_max"
-                        WhereClauseStr = "where Lmax >= " & Ldim
+                        WhereClauseStr = "where Lmax >= " & Ldim.ToString(System.Globalization.CultureInfo.InvariantCulture)
                     ElseIf strLiType = "TYPE79..19" Then
                         SelStr = SelStr & ", " + SqlRound("(min(Lmax) / 3)") + " as L_min,  " + SqlRound("max(Lmax)") + " as L_max"
-                        WhereClauseStr = "where Lmax >= " & Ldim
+                        WhereClauseStr = "where Lmax >= " & Ldim.ToString(System.Globalization.CultureInfo.InvariantCulture)
                     ElseIf strLiType = "TYPE79..37" Then
                         SelStr = SelStr & ", " + SqlRound(" (min(Lmax) / 3)") + " as L_min, " + SqlRound("max(Lmax)") + " as L_max"
-                        WhereClauseStr = "where Lmax >= " & Ldim
+                        WhereClauseStr = "where Lmax >= " & Ldim.ToString(System.Globalization.CultureInfo.InvariantCulture)
                     ElseIf strLiType = "TYPE79..3[49]" Then
                         SelStr = SelStr & ", " + SqlRound(" (min(L) / 3)") + " as L_min,  " + SqlRound("max(L)") + " as L_max"
-                        WhereClauseStr = "where L >= " & Ldim
+                        WhereClauseStr = "where L >= " & Ldim.ToString(System.Globalization.CultureInfo.InvariantCulture)
                     ElseIf strLiType = "TYPE20.9.." Then
                         SelStr = SelStr & ",  " + SqlRound("min(L_min)") + "as L_min,  " + SqlRound(" max(L_max)") + " as L_max"
-                        WhereClauseStr = "where L_max >= " & Ldim
+                        WhereClauseStr = "where L_max >= " & Ldim.ToString(System.Globalization.CultureInfo.InvariantCulture)
                     ElseIf strLiType = "TYPE27.9.." Then
                         SelStr = SelStr & ",  " + SqlRound("min(Lmin)") + " as L_min,  " + SqlRound("max(Lmax)") + " as L_max"
-                        WhereClauseStr = "where Lmax >= " & Ldim
+                        WhereClauseStr = "where Lmax >= " & Ldim.ToString(System.Globalization.CultureInfo.InvariantCulture)
                     ElseIf strLiType = "TYPE33" Then
                         SelStr = SelStr & ",  " + SqlRound("min(Lmin)") + " as L_min, " + SqlRound(" max(Lmax)") + " as L_max"
-                        WhereClauseStr = "where Lmax >= " & Ldim
+                        WhereClauseStr = "where Lmax >= " & Ldim.ToString(System.Globalization.CultureInfo.InvariantCulture)
                     ElseIf strLiType = "TYPE65, 66 & 67" Then
                         SelStr = SelStr & ", " + SqlRound("(min(L) / 3)") + " as L_min,  " + SqlRound("max(L)") + " as L_max"
-                        WhereClauseStr = "where L >= " & Ldim
+                        WhereClauseStr = "where L >= " & Ldim.ToString(System.Globalization.CultureInfo.InvariantCulture)
                     Else
                         SelStr = SelStr & ",  " + SqlRound("min(L)") + " as L_min,  " + SqlRound("max(L)") + " as L_max"
-                        WhereClauseStr = "where L >= " & Ldim
+                        WhereClauseStr = "where L >= " & Ldim.ToString(System.Globalization.CultureInfo.InvariantCulture)
                     End If
                     ' The length columns are aggregates, so the rows must be grouped by the
                     ' plain columns selected with them.
                     GroupByStr = "GROUP BY TypNr"
                     If HasEdim Then
-                        GroupByStr = GroupByStr & ", E"
+                        If strLiType = "TYPE30" Or strLiType = "TYPE39" Or strLiType = "TYPE58...[12]" Or strLiType = "TYPE58...[3456]" Or strLiType = "TYPE29..2." Then
+                            GroupByStr = GroupByStr & ", Emin, Emax"
+                        Else
+                            GroupByStr = GroupByStr & ", E"
+                        End If
                     End If
                 End If
                 ' DISTINCT and UNION both drop duplicate rows, so a type number listed in
@@ -103,11 +107,11 @@ Partial Public Module Database
                 stmtUnion = ""
                 ' The union stops at the first empty slot, so an empty entry in the list ends
                 ' the table list there.
-                While aFhTable(TableNr) <> ""
+                While TableNr <= UBound(aFhTable) AndAlso aFhTable(TableNr) <> ""
                     If stmtUnion <> "" Then
                         stmtUnion = stmtUnion & " union "
                     End If
-                    stmtUnion = stmtUnion & SelectStmt & " from " & aFhTable(TableNr)
+                    stmtUnion = stmtUnion & SelectStmt & " from " & aFhTable(TableNr) & " " & WhereClauseStr & " " & GroupByStr
                     TableNr = TableNr + 1
                 End While
                 ' With more than one table the combined result is sorted by its first column,
@@ -115,9 +119,9 @@ Partial Public Module Database
                 If TableNr > 1 Then
                     OrderByStr = "order by 1"
                 End If
-                ' The WHERE, GROUP BY and ORDER BY text is appended once, after the last
-                ' SELECT of the union. With a single table it covers the whole query.
-                stmtUnion = stmtUnion & " " & WhereClauseStr & " " & GroupByStr & " " & OrderByStr
+                ' The WHERE and GROUP BY text follows each SELECT of the union. The ORDER BY
+                ' text is appended once, after the last SELECT, and covers the whole query.
+                stmtUnion = stmtUnion & " " & OrderByStr
                 Using objDbCommand As DbCommand = CreateDbCommandObject(stmtUnion)
                     Using objDataReader As DbDataReader = CreateDbDataReader(objDbCommand)
                         If objDataReader.HasRows Then
