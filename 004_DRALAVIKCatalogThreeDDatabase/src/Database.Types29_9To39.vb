@@ -146,9 +146,9 @@ Partial Public Module Database
             ' more is never taken, so then the result keeps L = 99999 and its other fields
             ' stay unset, with no error raised.
             LiDB_GetType34 = New DataStructures.TYPE34 With {.L = 99999}
-            ' The length filter is added to the shared select as text. CStr formats
-            ' CurrentLdim using the current culture.
-            sSQLSelect = strSqlSelect(strArtNo) & " and ( (L*1) >= " & CStr(CurrentLdim) & ")"
+            ' The length filter is added to the shared select as text. CurrentLdim is
+            ' formatted using the invariant culture.
+            sSQLSelect = strSqlSelect(strArtNo) & " and ( (L*1) >= " & CurrentLdim.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
             Using CurrentDbCommand As DbCommand = CreateDbCommandObject(sSQLSelect)
                 Using CurrentDbDataReader As DbDataReader = Me.CreateDbDataReader(CurrentDbCommand)
                     ' This tracks whether the query returned any row at all, not whether a row
