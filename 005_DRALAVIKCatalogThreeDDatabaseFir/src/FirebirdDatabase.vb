@@ -95,6 +95,7 @@ Public Module FirebirdDatabase
             ' A missing value gives Nothing, and Directory.Exists(Nothing) is False, so that case
             ' also throws.
             Dim strFirebirdDllPath As String = regAppKey.GetValue("Firebird Dll Path")
+            regAppKey.Close()
             If Not System.IO.Directory.Exists(strFirebirdDllPath) Then
                 Throw New Exception(String.Format("AssemblyResolveEventHandler4FB: Sub folder path ""{0}"" doesn't exist!", strFirebirdDllPath))
             End If
@@ -141,6 +142,7 @@ Public Module FirebirdDatabase
 
                     strConnection = ServerConnectionString(strUser, strPass, strDatabase, strServerName, strPort)
                 End If
+                regAppKey.Close()
                 Return strConnection
             End Get
         End Property
