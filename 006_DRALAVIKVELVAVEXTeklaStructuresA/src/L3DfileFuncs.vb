@@ -18,9 +18,9 @@ Module L3DfileFuncs
     End Structure
 
     ''' <summary>
-    ''' mL3Dversion is never reset between files. A file without a "$*     998" line is read with
-    ''' the previous file's version, or with the default. That line must come before the parts list,
-    ''' because ReadPartListData checks the version on every row.
+    ''' mL3Dversion is reset to the default for each file. A file without a "$*     998" line is read
+    ''' with the default version. That line must come before the parts list, because
+    ''' ReadPartListData checks the version on every row.
     ''' </summary>
     Dim mL3Dversion As TypeDefs.L3Dversion = New TypeDefs.L3Dversion
 
@@ -237,14 +237,13 @@ Module L3DfileFuncs
             ListPartData.Add(pd)
             ' Type must have at least four characters. A part matching "20?-9" that directly
             ' follows a "20?-2" part trades places with it in the list.
-            If pd.Type.Substring(0, 2) = "20" And pd.Type.Substring(3, 1) = "9" Then
+            If ListPartData.Count > 1 AndAlso pd.Type.Substring(0, 2) = "20" And pd.Type.Substring(3, 1) = "9" Then
                 Dim pdn As TypeDefs.TPartListData
                 Dim pdp As TypeDefs.TPartListData
                 Dim dummy As Double
                 '
                 pdn = ListPartData(ListPartData.Count - 1)
-                ' This reads the entry before the new one, so a matching part that is first in the
-                ' list makes this index -1.
+                ' This reads the entry before the new one.
                 pdp = ListPartData(ListPartData.Count - 2)
                 If pdp.Type.Substring(0, 2) = "20" And pdp.Type.Substring(3, 1) = "2" Then
                     '  Unterlegtöpfe tauschen
@@ -290,6 +289,7 @@ Module L3DfileFuncs
         ListPartHeader = Nothing
         DicPartHeader = Nothing
         ListPartData = Nothing
+        mL3Dversion = New TypeDefs.L3Dversion
         '
         GlobalVars.Supportdata.breiteDB = 0.0
         GlobalVars.Supportdata.breiteEingabe = 0.0
@@ -502,17 +502,17 @@ Module L3DfileFuncs
             f1 = InStr(1, line, "$*     214", vbTextCompare)
             If f1 > 0 Then
                 f1 = InStr(1, line, ":", vbTextCompare)
-                GlobalVars.Supportdata.Termperature = Convert.ToInt32(Trim(Mid(line, f1 + 1)).Replace(".", DecimalSeparator))
+                GlobalVars.Supportdata.Termperature = Convert.ToDouble(Trim(Mid(line, f1 + 1)).Replace(".", DecimalSeparator))
             End If
             f1 = InStr(1, line, "$*     215", vbTextCompare)
             If f1 > 0 Then
                 f1 = InStr(1, line, ":", vbTextCompare)
-                GlobalVars.Supportdata.WorkingRange = Convert.ToInt32(Trim(Mid(line, f1 + 1)).Replace(".", DecimalSeparator))
+                GlobalVars.Supportdata.WorkingRange = Convert.ToDouble(Trim(Mid(line, f1 + 1)).Replace(".", DecimalSeparator))
             End If
             f1 = InStr(1, line, "$*     216", vbTextCompare)
             If f1 > 0 Then
                 f1 = InStr(1, line, ":", vbTextCompare)
-                GlobalVars.Supportdata.PresetPosition = Convert.ToInt32(Trim(Mid(line, f1 + 1)).Replace(".", DecimalSeparator))
+                GlobalVars.Supportdata.PresetPosition = Convert.ToDouble(Trim(Mid(line, f1 + 1)).Replace(".", DecimalSeparator))
             End If
             f1 = InStr(1, line, "$*     400", vbTextCompare)
             If f1 > 0 Then
