@@ -39,9 +39,10 @@ namespace VelveLio
             string ValueAssemPath = "Assembly Search Path";
             string ValueAssemNames = "Assembly names";
 
+            RegistryKey rkey = null, root = null;
             try
             {
-                RegistryKey rkey = Registry.LocalMachine.OpenSubKey(KeyPath);
+                rkey = Registry.LocalMachine.OpenSubKey(KeyPath);
                 if (rkey == null)
                 {
                     MessageBox.Show("Registry key for Velvavex4TS not found");
@@ -114,6 +115,7 @@ namespace VelveLio
                 }
 
                 // then special Tekla assemblies
+                root = rkey;
                 rkey = rkey.OpenSubKey(KeyPathTS);
                 if (rkey != null)
                 {
@@ -162,6 +164,11 @@ namespace VelveLio
                 // The full exception text, including the stack, is shown to the user.
                 MessageBox.Show(ex.ToString());
                 return null;
+            }
+            finally
+            {
+                if (root != null) root.Close();
+                if (rkey != null) rkey.Close();
             }
         }
 
