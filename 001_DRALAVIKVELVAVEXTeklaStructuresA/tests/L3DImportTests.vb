@@ -52,6 +52,13 @@ Public Class L3DImportTests
     End Sub
 
     <Fact>
+    Public Sub FileStartingWithAPotAndADecimalTemperatureIsImported()
+        Dim support = Component(Run("PlacePart.exe", "-import", "-catalog", "2020", "pot-first.L3D").Item1, "VelveLio")
+        Assert.Contains("attr.P01_PartNumber=s:202915", support)
+        Assert.Contains("attr.Temperature=d:20.5", support)
+    End Sub
+
+    <Fact>
     Public Sub FileWithoutPartsInsertsNothing()
         Dim result = Run("PlacePart.exe", "-import", "-catalog", "2020", "empty.L3D")
         Assert.Empty(result.Item1)

@@ -24,6 +24,32 @@ Public Class CatalogPluginTests
     End Sub
 
     <Fact>
+    Public Sub EveryPieceIsAddedToTheFirstPart()
+        ' The clamp's strap, its turned copy and the four bolts.
+        Dim made = HostModel.Insert("DRALAVIK_CATALOG_PART__TYPE_45", New Point(0, 0, 0), "Catalog", "2020", "partno", "451115")
+        Dim strap = made.Single(Function(o) o("kind") = "PolyBeam")
+        Dim pieces = made.Where(Function(o) o("kind") = "BooleanPart").ToList()
+        Assert.Equal(5, pieces.Count)
+        Assert.All(pieces, Sub(o) Assert.Equal(strap("id"), o("father")))
+    End Sub
+
+    <Fact>
+    Public Sub BoltsSitAtTheFourCorners()
+        ' The four bolts of diameter c sit at the four corners.
+        Dim row = Db().LiDB_GetType53_29("531129")
+        Dim bolts = HostModel.Insert("DRALAVIK_CATALOG_PART__TYPE_53", New Point(0, 0, 0), "Catalog", "2020", "partno", "531129").Where(Function(o) o("kind") = "BooleanPart" AndAlso HostModel.Profile(o) = "D" & row.c)
+        Assert.Equal(4, bolts.Select(Function(o) String.Join(",", HostModel.Points(o)(0))).Distinct().Count())
+    End Sub
+
+    <Fact>
+    Public Sub BottomConnectionIsBuiltOnlyWhenAsked()
+        Dim withCon = HostModel.Insert("DRALAVIK_CATALOG_PART__TYPE_202", New Point(0, 0, 0), "Catalog", "2020", "partno", "202215", "edim", 400.0, "WithBottomCon", 1)
+        Dim without = HostModel.Insert("DRALAVIK_CATALOG_PART__TYPE_202", New Point(0, 0, 0), "Catalog", "2020", "partno", "202215", "edim", 400.0, "WithBottomCon", 0)
+        ' The lower pin and shaft are left out.
+        Assert.Equal(withCon.Count - 2, without.Count)
+    End Sub
+
+    <Fact>
     Public Sub MissingPartNumberInsertsNothing()
         Dim console As New IO.StringWriter()
         Dim out = System.Console.Out

@@ -66,4 +66,16 @@ Public Class CatalogDatabaseTests
         Assert.Equal(0, UBound(longer, 2))
         Assert.Equal("793225", longer(0, 0))
     End Sub
+
+    <Fact>
+    Public Sub FractionalWidthIsReadInAnyCulture()
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            ' The narrowest row at least 350.5 wide.
+            Assert.Equal(400.0, Db.LiDB_GetType78("781115", 350.5).B)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+    End Sub
 End Class
