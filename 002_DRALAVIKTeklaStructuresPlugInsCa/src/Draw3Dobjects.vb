@@ -223,30 +223,30 @@ Module Draw3Dobjects
 
     Public Function PlaSurProj(ByVal num As Integer, ByRef vectors() As TypeDefs.Vector, ByVal dicke As Double, Optional ByVal Depth As Position.DepthEnum = Position.DepthEnum.FRONT, Optional ByVal Rotation As Position.RotationEnum = Position.RotationEnum.TOP) As Part
         'x,y,z Daten für mindestens 3 bis maximal 10 Punkte übergeben
-        Dim bla As New ContourPlate
+        Dim plate As New ContourPlate
 
         ' Depth is set again below from the parameter, and that later value is the one that stays.
-        bla.Position.Depth = Position.DepthEnum.FRONT
+        plate.Position.Depth = Position.DepthEnum.FRONT
 
         Dim mCPList As New List(Of ContourPoint)
 
         ' Exactly num points are read from vectors, so num must not exceed the array length. The
         ' existing note asks for 3 to 10 points.
         For i = 0 To num - 1
-            bla.AddContourPoint(New ContourPoint(New Global.Tekla.Structures.Geometry3d.Point(vectors(i).x, vectors(i).y, vectors(i).z), Nothing))
+            plate.AddContourPoint(New ContourPoint(New Global.Tekla.Structures.Geometry3d.Point(vectors(i).x, vectors(i).y, vectors(i).z), Nothing))
         Next
 
         ' The thickness is made positive and then truncated, so dicke -12.7 gives "BL12".
-        bla.Profile.ProfileString = DRALAVIK_CP_ProfileNameStart + CStr(Int(Abs(dicke)))
-        bla.Material.MaterialString = mMaterial
-        bla.Finish = mFinish
-        bla.Class = mClass
-        bla.Position.Depth = Depth
-        bla.Position.Rotation = Rotation
+        plate.Profile.ProfileString = DRALAVIK_CP_ProfileNameStart + CStr(Int(Abs(dicke)))
+        plate.Material.MaterialString = mMaterial
+        plate.Finish = mFinish
+        plate.Class = mClass
+        plate.Position.Depth = Depth
+        plate.Position.Rotation = Rotation
 
-        bla.Insert()
+        plate.Insert()
 
-        PlaSurProj = bla
+        PlaSurProj = plate
     End Function
 
     '-------------------------------------------------------------------------------------------------------------
