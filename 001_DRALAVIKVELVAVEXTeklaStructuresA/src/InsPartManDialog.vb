@@ -145,7 +145,7 @@ Public Class InsPartManDialog
 
             ' Each column of the result is one part number with its ranges, laid out as described
             ' at mydata_array.
-            mydata_array = CType(DimDataDb(mCatalog), CustomPart3DdataDB).LiDB_GetTypeNoList(cbType.Text, DataRow.Row.Item("TabName"), DataRow.Row.Item("BlockPos"), DataRow.Row.Item("Edim"), DataRow.Row.Item("Ldim"), Ldim)
+            mydata_array = DimDataDb(mCatalog).LiDB_GetTypeNoList(cbType.Text, DataRow.Row.Item("TabName"), DataRow.Row.Item("BlockPos"), DataRow.Row.Item("Edim"), DataRow.Row.Item("Ldim"), Ldim)
 
             cbArtNo.Items.Clear()
             Dim Index As Integer
@@ -277,10 +277,10 @@ Public Class InsPartManDialog
             DimChanging = True
             ' Lists only types allowed for manual selection, ordered by the first column. The true
             ' literal comes from the database object.
-            Dim mySelectStatement As String = "SELECT * FROM DralavikTypes where  ManSelAllowed = " & CType(DimDataDb(mCatalog), CustomPart3DdataDB).SqlTrue & " order by 1"
+            Dim mySelectStatement As String = "SELECT * FROM DralavikTypes where  ManSelAllowed = " & DimDataDb(mCatalog).SqlTrue & " order by 1"
 
             Using myCommand As DbCommand = DimDataDb(mCatalog).CreateDbCommandObject(mySelectStatement)
-                Using myDataAdapter As DbDataAdapter = CType(DimDataDb(mCatalog), CustomPart3DdataDB).CreateDataAdapter(myCommand)
+                Using myDataAdapter As DbDataAdapter = DimDataDb(mCatalog).CreateDataAdapter(myCommand)
                     ' Kept in a field because cbType stays bound to it after the adapter is gone;
                     ' it is disposed with the form.
                     objDataTable = New DataTable

@@ -16,7 +16,7 @@ Public Class DralavikCatalogPartType11
     Public Overrides Function GetEdim() As Double
         ' Called by CheckValues when dEdim is unset, reading E from the catalog row for the
         ' part number.
-        Return CType(DimDataDb(data.Catalog), CustomPart3DdataDB).LiDB_GetType11(data.PartNo).e
+        Return DimDataDb(data.Catalog).LiDB_GetType11(data.PartNo).e
     End Function
     Sub New(data As StructuresBaseDataPartNoEdimBlockPos)
         MyBase.New(data)

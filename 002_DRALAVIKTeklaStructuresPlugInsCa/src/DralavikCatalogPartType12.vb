@@ -31,8 +31,7 @@ Public Class DralavikCatalogPartType12 ' sin
     End Function
 
     Public Overrides Function GetEdim() As Double
-        ' CType throws if the catalog's dimension database is not a CustomPart3DdataDB.
-        Return CType(modVelvavex4TsDb.DimDataDb(Me.data.Catalog), DRALAVIK.Catalog.ThreeD.Database.Database.CustomPart3DdataDB).LiDB_GetType12(Me.data.PartNo).E
+        Return modVelvavex4TsDb.DimDataDb(Me.data.Catalog).LiDB_GetType12(Me.data.PartNo).E
     End Function
 
     Public Overrides Sub CreatePart(ByVal objList As System.Collections.Generic.List(Of Tekla.Structures.Model.ModelObject))

@@ -23,9 +23,8 @@ Public Class DralavikCatalogPartType16_15
 
     Public Overrides Function GetEdim() As Double
         Dim typeData As DRALAVIK.Catalog.ThreeD.DataStructures.TYPE16
-        ' CType to CustomPart3DdataDB throws if the catalog's dimension database is another type;
-        ' e is the returned edim.
-        typeData = CType(modVelvavex4TsDb.DimDataDb(data.Catalog), Database.CustomPart3DdataDB).LiDB_GetType16(data.PartNo)
+        ' The record's e is the returned edim.
+        typeData = modVelvavex4TsDb.DimDataDb(data.Catalog).LiDB_GetType16(data.PartNo)
         Return typeData.e
     End Function
 
@@ -59,7 +58,7 @@ Public Class DralavikCatalogPartType16
 
     Public Overrides Function GetEdim() As Double
         Dim typeData As DRALAVIK.Catalog.ThreeD.DataStructures.TYPE16
-        typeData = CType(modVelvavex4TsDb.DimDataDb(data.Catalog), Database.CustomPart3DdataDB).LiDB_GetType16(data.PartNo)
+        typeData = modVelvavex4TsDb.DimDataDb(data.Catalog).LiDB_GetType16(data.PartNo)
         Return typeData.e
     End Function
 
@@ -97,7 +96,7 @@ Public Class DralavikCatalogPartType16_25
     End Function
 
     Public Overrides Function GetEdim() As Double
-        Return CType(modVelvavex4TsDb.DimDataDb(data.Catalog), Database.CustomPart3DdataDB).LiDB_GetType16_25(data.PartNo).e
+        Return modVelvavex4TsDb.DimDataDb(data.Catalog).LiDB_GetType16_25(data.PartNo).e
     End Function
 
     Public Overrides Sub CreatePart(ByVal objList As List(Of ModelObject))

@@ -29,9 +29,8 @@ Public Class DralavikCatalogPartType16_9
   End Function
 
   Public Overloads Overrides Function GetEdim() As Double
-    ' Reads field e of the TYPE16 record for data.PartNo; CType throws if the catalog's database
-    ' is not a CustomPart3DdataDB.
-    Return CType(modVelvavex4TsDb.DimDataDb(data.Catalog), Global.DRALAVIK.Catalog.ThreeD.Database.Database.CustomPart3DdataDB).LiDB_GetType16(data.PartNo).e
+    ' Reads field e of the TYPE16 record for data.PartNo.
+    Return modVelvavex4TsDb.DimDataDb(data.Catalog).LiDB_GetType16(data.PartNo).e
   End Function
 
   Public Overrides Sub CreatePart(ByVal objList As List(Of ModelObject))

@@ -23,9 +23,7 @@ Public Class DralavikCatalogPartType18
 #End Region
 
    Public Overrides Function GetEdim() As Double
-      ' CType throws InvalidCastException if the database for this catalog is not a
-      ' CustomPart3DdataDB.
-      Return CType(DimDataDb(data.Catalog), Global.DRALAVIK.Catalog.ThreeD.Database.Database.CustomPart3DdataDB).LiDB_GetType18(data.PartNo).E
+      Return DimDataDb(data.Catalog).LiDB_GetType18(data.PartNo).E
    End Function
 
 

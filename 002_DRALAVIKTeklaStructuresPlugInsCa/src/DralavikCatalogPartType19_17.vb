@@ -22,8 +22,7 @@ Public Class DralavikCatalogPartType19_17
 	End Function
 
 	Public Overrides Function GetEdim() As Double
-		' CType throws if the catalogue database is not a CustomPart3DdataDB.
-		Return CType(DimDataDb(data.Catalog), CustomPart3DdataDB).LiDB_GetType19(data.PartNo).E
+		Return DimDataDb(data.Catalog).LiDB_GetType19(data.PartNo).E
 	End Function
 
 	Public Overrides Sub CreatePart(ByVal objList As List(Of ModelObject))

@@ -21,9 +21,7 @@ Public Class DralavikCatalogPartType19_37
     End Function
 
     Public Overrides Function GetEdim() As Double
-        ' CType throws InvalidCastException when the catalog's dimension database is not a
-        ' CustomPart3DdataDB.
-        Return CType(modVelvavex4TsDb.DimDataDb(data.Catalog), Database.CustomPart3DdataDB).LiDB_GetType19(data.PartNo).E
+        Return modVelvavex4TsDb.DimDataDb(data.Catalog).LiDB_GetType19(data.PartNo).E
     End Function
 
     Public Overrides Sub CreatePart(ByVal objList As List(Of TSM.ModelObject))

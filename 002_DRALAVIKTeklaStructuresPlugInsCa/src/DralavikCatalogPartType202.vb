@@ -25,9 +25,7 @@ Public Class DralavikCatalogPartType202
     End Function
 
     Public Overrides Function GetEdim() As Double
-        ' CType throws InvalidCastException when the catalog's database object is not a
-        ' CustomPart3DdataDB.
-        Return CType(modVelvavex4TsDb.DimDataDb(data.Catalog), DRALAVIK.Catalog.ThreeD.Database.Database.CustomPart3DdataDB).LiDB_GetType202(data.PartNo).e
+        Return modVelvavex4TsDb.DimDataDb(data.Catalog).LiDB_GetType202(data.PartNo).e
     End Function
 
     Public Overrides Sub CreatePart(ByVal objList As System.Collections.Generic.List(Of Tekla.Structures.Model.ModelObject))
@@ -53,7 +51,7 @@ Public Class DralavikCatalogPartType209
     ''' Li_20_9 builds the part from the 20.2 row of the same size (3rd digit 2), whose e this is.
     ''' </summary>
     Public Overrides Function GetEdim() As Double
-        Return CType(modVelvavex4TsDb.DimDataDb(data.Catalog), DRALAVIK.Catalog.ThreeD.Database.Database.CustomPart3DdataDB).LiDB_GetType202(Left(data.PartNo, 3) & "2" & Right(data.PartNo, 2)).e
+        Return modVelvavex4TsDb.DimDataDb(data.Catalog).LiDB_GetType202(Left(data.PartNo, 3) & "2" & Right(data.PartNo, 2)).e
     End Function
 
     Public Overrides Sub CreatePart(ByVal objList As System.Collections.Generic.List(Of Tekla.Structures.Model.ModelObject))

@@ -14,8 +14,8 @@ Public Class DralavikCatalogPartType25
 
     Public Overrides Function GetEdim() As Double
         ' The dimension is the x value of this part number's type-25 record in the catalog's
-        ' database; CType throws if that database is another type.
-        Return CType(modVelvavex4TsDb.DimDataDb(data.Catalog), DRALAVIK.Catalog.ThreeD.Database.Database.CustomPart3DdataDB).LiDB_GetType25(data.PartNo).x
+        ' database.
+        Return modVelvavex4TsDb.DimDataDb(data.Catalog).LiDB_GetType25(data.PartNo).x
     End Function
 
     Public Overrides Sub CreatePart(objList As List(Of ModelObject))

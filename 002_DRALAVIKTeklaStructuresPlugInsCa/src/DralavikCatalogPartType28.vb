@@ -14,8 +14,7 @@ Public Class DralavikCatalogPartType28
     End Sub
 
     Public Overrides Function GetEdim() As Double
-        ' CType throws if the catalog database is not a CustomPart3DdataDB.
-        Return CType(DimDataDb(data.Catalog), CustomPart3DdataDB).LiDB_GetType28(data.PartNo).E
+        Return DimDataDb(data.Catalog).LiDB_GetType28(data.PartNo).E
     End Function
 
     Public Overrides Sub CreatePart(ByVal objList As Generic.List(Of ModelObject))

@@ -14,10 +14,7 @@ Public Class DralavikCatalogPartType29
   End Sub
 
   Public Overrides Function GetEdim() As Double
-    Dim Li29 As DRALAVIK.Catalog.ThreeD.Database.Database.CustomPart3DdataDB
-    ' CType throws InvalidCastException if the catalog's database is not a CustomPart3DdataDB.
-    Li29 = CType(modVelvavex4TsDb.DimDataDb(data.Catalog), DRALAVIK.Catalog.ThreeD.Database.Database.CustomPart3DdataDB)
-    Return Li29.LiDB_GetType29(data.PartNo).E
+    Return modVelvavex4TsDb.DimDataDb(data.Catalog).LiDB_GetType29(data.PartNo).E
   End Function
 
   ''' <summary>

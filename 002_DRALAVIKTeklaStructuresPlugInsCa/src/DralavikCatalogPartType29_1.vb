@@ -15,9 +15,8 @@ Public Class DralavikCatalogPartType29_1
     End Sub
 
     Public Overrides Function GetEdim() As Double
-        ' Reads the Type 29 record; CType throws if the catalog database is not a
-        ' CustomPart3DdataDB.
-        Return CType(DimDataDb(data.Catalog), CustomPart3DdataDB).LiDB_GetType29(data.PartNo).E
+        ' Reads the Type 29 record.
+        Return DimDataDb(data.Catalog).LiDB_GetType29(data.PartNo).E
     End Function
 
     Public Overrides Sub CreatePart(ByVal objList As Generic.List(Of ModelObject))

@@ -14,7 +14,7 @@ Public Class DralavikCatalogPartType29_2
 
   Public Overrides Function GetEdim() As Double
     Dim Li29 As DRALAVIK.Catalog.ThreeD.Database.Database.CustomPart3DdataDB
-    Li29 = CType(modVelvavex4TsDb.DimDataDb(data.Catalog), DRALAVIK.Catalog.ThreeD.Database.Database.CustomPart3DdataDB)
+    Li29 = modVelvavex4TsDb.DimDataDb(data.Catalog)
     Return Li29.LiDB_GetType29(data.PartNo).E
   End Function
 

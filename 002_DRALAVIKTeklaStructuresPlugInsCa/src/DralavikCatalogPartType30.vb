@@ -11,9 +11,7 @@ Public Class DralavikCatalogPartType30
     End Sub
 
     Public Overrides Function GetEdim() As Double
-        ' CType throws InvalidCastException if the database held for data.Catalog is not a
-        ' CustomPart3DdataDB.
-        Return CType(modVelvavex4TsDb.DimDataDb(data.Catalog), Global.DRALAVIK.Catalog.ThreeD.Database.Database.CustomPart3DdataDB).LiDB_GetType30(data.PartNo).E_mid
+        Return modVelvavex4TsDb.DimDataDb(data.Catalog).LiDB_GetType30(data.PartNo).E_mid
     End Function
 
     Public Overrides Sub CreatePart(ByVal objList As List(Of Tekla.Structures.Model.ModelObject))

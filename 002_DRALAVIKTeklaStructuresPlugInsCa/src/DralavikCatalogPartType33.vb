@@ -18,9 +18,8 @@ Public Class DralavikCatalogPartType33
     End Sub
 
     Public Overrides Function GetLdim() As Double
-        ' Returns the catalog's Lmin for this part number; CType throws if the catalog data is not
-        ' a CustomPart3DdataDB.
-        Return CType(modVelvavex4TsDb.DimDataDb(data.Catalog), Global.DRALAVIK.Catalog.ThreeD.Database.Database.CustomPart3DdataDB).LiDB_GetType33(data.PartNo).Lmin
+        ' Returns the catalog's Lmin for this part number.
+        Return modVelvavex4TsDb.DimDataDb(data.Catalog).LiDB_GetType33(data.PartNo).Lmin
     End Function
 
     Public Overrides Sub CreatePart(ByVal objList As List(Of ModelObject))

@@ -15,9 +15,8 @@ Public Class DralavikCatalogPartType34
     End Sub
 
     Public Overrides Function GetLdim() As Double
-        ' CType throws if the database for data.Catalog is not a CustomPart3DdataDB; only the
-        ' L field of the looked-up part is used.
-        Return CType(modVelvavex4TsDb.DimDataDb(data.Catalog), Global.DRALAVIK.Catalog.ThreeD.Database.Database.CustomPart3DdataDB).LiDB_GetType34(data.PartNo, 1).L
+        ' Only the L field of the looked-up part is used.
+        Return modVelvavex4TsDb.DimDataDb(data.Catalog).LiDB_GetType34(data.PartNo, 1).L
     End Function
 
     Public Overrides Sub CreatePart(ByVal objList As System.Collections.Generic.List(Of Tekla.Structures.Model.ModelObject))

@@ -21,9 +21,8 @@ Public Class DralavikCatalogPartType39
 #Region "overrides"
 
     Public Overrides Function GetEdim() As Double
-        ' Returns E_mid of the type 39 record for data.PartNo; the DimDataDb(data.Catalog) object
-        ' must be a CustomPart3DdataDB, or the cast throws InvalidCastException.
-        Return CType(DimDataDb(data.Catalog), Global.DRALAVIK.Catalog.ThreeD.Database.Database.CustomPart3DdataDB).LiDB_GetType39(data.PartNo).E_mid
+        ' Returns E_mid of the type 39 record for data.PartNo.
+        Return DimDataDb(data.Catalog).LiDB_GetType39(data.PartNo).E_mid
     End Function
 
     Public Overrides Sub CreatePart(objList As System.Collections.Generic.List(Of Tekla.Structures.Model.ModelObject))

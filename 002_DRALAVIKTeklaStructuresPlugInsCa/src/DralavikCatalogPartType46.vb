@@ -11,9 +11,8 @@ Public Class DralavikCatalogPartType46
     End Sub
 
     Public Overrides Function GetLdim() As Double
-        ' CType throws if this catalog's database is not a CustomPart3DdataDB; only field l is
-        ' used.
-        Return CType(modVelvavex4TsDb.DimDataDb(Data.Catalog), Global.DRALAVIK.Catalog.ThreeD.Database.Database.CustomPart3DdataDB).LiDB_GetType46(Data.PartNo, 1.0).l
+        ' Only field l is used.
+        Return modVelvavex4TsDb.DimDataDb(Data.Catalog).LiDB_GetType46(Data.PartNo, 1.0).l
     End Function
 
     Public Overrides Sub CreatePart(ByVal objList As System.Collections.Generic.List(Of Tekla.Structures.Model.ModelObject))

@@ -30,9 +30,8 @@ Public Class DralavikCatalogPartType48
 	End Sub
 
     Public Overrides Function GetLdim() As Double
-		' CType throws an InvalidCastException if the database for data.Catalog is not a
-		' CustomPart3DdataDB; only the length field l of the lookup result is returned.
-		Return CType(modVelvavex4TsDb.DimDataDb(data.Catalog), Global.DRALAVIK.Catalog.ThreeD.Database.Database.CustomPart3DdataDB).LiDB_GetType48(data.PartNo, 1.0#).l
+		' Only the length field l of the lookup result is returned.
+		Return modVelvavex4TsDb.DimDataDb(data.Catalog).LiDB_GetType48(data.PartNo, 1.0#).l
 	End Function
 
     Public Overrides Sub CreatePart(ByVal objList As System.Collections.Generic.List(Of Tekla.Structures.Model.ModelObject))

@@ -37,9 +37,9 @@ Public Class DralavikCatalogPartType58
         ' for 1 and 2. Anything else reads the 3456 table, including a part number shorter than
         ' six characters, where Mid returns an empty string.
         If Mid(data.PartNo, 6, 1) = "1" Or Mid(data.PartNo, 6, 1) = "2" Then
-            Return (CType(DimDataDb(data.Catalog), DRALAVIK.Catalog.ThreeD.Database.Database.CustomPart3DdataDB).LiDB_GetType58_12(data.PartNo).Emin)
+            Return (DimDataDb(data.Catalog).LiDB_GetType58_12(data.PartNo).Emin)
         Else
-            Return (CType(DimDataDb(data.Catalog), DRALAVIK.Catalog.ThreeD.Database.Database.CustomPart3DdataDB).LiDB_GetType58_3456(data.PartNo).Emin)
+            Return (DimDataDb(data.Catalog).LiDB_GetType58_3456(data.PartNo).Emin)
         End If
     End Function
 

@@ -15,12 +15,9 @@ Public Class DralavikCatalogPartType65
         Return "TYPE65, 66 & 67"
     End Function
 
-    ''' <summary>
-    ''' CType throws if this catalog's database is not a CustomPart3DdataDB.
-    ''' </summary>
     Public Overrides Function GetEdim() As Double
         ' return the l-value from catalog
-        Return CType(modVelvavex4TsDb.DimDataDb(Me.data.Catalog), DRALAVIK.Catalog.ThreeD.Database.Database.CustomPart3DdataDB).LiDB_GetType65(Me.data.PartNo).l
+        Return modVelvavex4TsDb.DimDataDb(Me.data.Catalog).LiDB_GetType65(Me.data.PartNo).l
     End Function
 
     Protected Overrides Sub InitData()

@@ -28,11 +28,11 @@ Public Class DralavikCatalogPartType79_11
     ''' its own lookup.
     ''' </summary>
     Public Overrides Function GetLdim() As Double
-        Return CType(modVelvavex4TsDb.DimDataDb(data.Catalog), DRALAVIK.Catalog.ThreeD.Database.Database.CustomPart3DdataDB).LiDB_GetType79_11(data.PartNo, 1.0).Lmax
+        Return modVelvavex4TsDb.DimDataDb(data.Catalog).LiDB_GetType79_11(data.PartNo, 1.0).Lmax
     End Function
 
     Public Overrides Function GetEdim() As Double
-        Return CType(modVelvavex4TsDb.DimDataDb(data.Catalog), DRALAVIK.Catalog.ThreeD.Database.Database.CustomPart3DdataDB).LiDB_GetType79_11(data.PartNo, 1.0).e
+        Return modVelvavex4TsDb.DimDataDb(data.Catalog).LiDB_GetType79_11(data.PartNo, 1.0).e
     End Function
     Public Overrides Sub CreatePart(ByVal objList As System.Collections.Generic.List(Of Tekla.Structures.Model.ModelObject))
         ' The geometry uses the stored dLdim and dEdim values.

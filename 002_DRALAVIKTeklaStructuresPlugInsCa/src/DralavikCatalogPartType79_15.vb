@@ -15,14 +15,13 @@ Public Class DralavikCatalogPartType79_15
     End Function
 
     Public Overrides Function GetLdim() As Double
-        ' Length is the catalogue row's Lmax for this part number; CType throws if the database
-        ' for data.Catalog is not a CustomPart3DdataDB.
-        Return CType(DimDataDb(data.Catalog), Global.DRALAVIK.Catalog.ThreeD.Database.Database.CustomPart3DdataDB).LiDB_GetType79_15(data.PartNo, 1).Lmax
+        ' Length is the catalogue row's Lmax for this part number.
+        Return DimDataDb(data.Catalog).LiDB_GetType79_15(data.PartNo, 1).Lmax
     End Function
 
     Public Overrides Function GetEdim() As Double
         ' Offset comes from the same catalogue lookup, field e.
-        Return CType(DimDataDb(data.Catalog), Global.DRALAVIK.Catalog.ThreeD.Database.Database.CustomPart3DdataDB).LiDB_GetType79_15(data.PartNo, 1).e
+        Return DimDataDb(data.Catalog).LiDB_GetType79_15(data.PartNo, 1).e
     End Function
 
     Public Overrides Sub CreatePart(ByVal objList As System.Collections.Generic.List(Of Tekla.Structures.Model.ModelObject))

@@ -32,9 +32,8 @@ Public Class DralavikCatalogPartType79_17
     ''' </summary>
     Public Overrides Function GetLdim() As Double
 
-        ' The Ldim default is the Lmax of the catalog row looked up for data.PartNo. CType throws
-        ' InvalidCastException if DimDataDb returns another database type for data.Catalog.
-        Return CType(DimDataDb(data.Catalog), Global.DRALAVIK.Catalog.ThreeD.Database.Database.CustomPart3DdataDB).LiDB_GetType79_19(data.PartNo, 1.0).Lmax
+        ' The Ldim default is the Lmax of the catalog row looked up for data.PartNo.
+        Return DimDataDb(data.Catalog).LiDB_GetType79_19(data.PartNo, 1.0).Lmax
 
     End Function
 
@@ -43,7 +42,7 @@ Public Class DralavikCatalogPartType79_17
     Public Overrides Function GetEdim() As Double
 
         ' The Edim default is the e value of the same lookup that GetLdim uses.
-        Return CType(DimDataDb(data.Catalog), Global.DRALAVIK.Catalog.ThreeD.Database.Database.CustomPart3DdataDB).LiDB_GetType79_19(data.PartNo, 1.0).e
+        Return DimDataDb(data.Catalog).LiDB_GetType79_19(data.PartNo, 1.0).e
 
     End Function
 

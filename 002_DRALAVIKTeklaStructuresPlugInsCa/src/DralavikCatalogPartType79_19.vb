@@ -27,11 +27,11 @@ Public Class DralavikCatalogPartType79_19
     ''' Ldim is the catalog row's Lmax; each getter runs its own lookup by part number.
     ''' </summary>
     Public Overrides Function GetLdim() As Double
-        Return CType(DimDataDb(Me.data.Catalog), Global.DRALAVIK.Catalog.ThreeD.Database.Database.CustomPart3DdataDB).LiDB_GetType79_19(Me.data.PartNo, 1.0).Lmax
+        Return DimDataDb(Me.data.Catalog).LiDB_GetType79_19(Me.data.PartNo, 1.0).Lmax
     End Function
 
     Public Overrides Function GetEdim() As Double
-        Return CType(DimDataDb(Me.data.Catalog), Global.DRALAVIK.Catalog.ThreeD.Database.Database.CustomPart3DdataDB).LiDB_GetType79_19(Me.data.PartNo, 1.0).e
+        Return DimDataDb(Me.data.Catalog).LiDB_GetType79_19(Me.data.PartNo, 1.0).e
     End Function
 
     Public Overrides Sub CreatePart(ByVal objList As System.Collections.Generic.List(Of Tekla.Structures.Model.ModelObject))

@@ -17,9 +17,8 @@ Public Class DralavikCatalogPartType79_34_39
     End Function
 
     Overrides Function GetLdim() As Double
-        ' CType throws InvalidCastException if this catalogue's database is not a
-        ' CustomPart3DdataDB; only the l field of the lookup result becomes the length.
-        Return CType(modVelvavex4TsDb.DimDataDb(Me.data.Catalog), DRALAVIK.Catalog.ThreeD.Database.Database.CustomPart3DdataDB).LiDB_GetType79_34_39(Me.data.PartNo, 1.0).l
+        ' Only the l field of the lookup result becomes the length.
+        Return modVelvavex4TsDb.DimDataDb(Me.data.Catalog).LiDB_GetType79_34_39(Me.data.PartNo, 1.0).l
     End Function
 
     Overrides Sub CreatePart(ByVal objList As System.Collections.Generic.List(Of Tekla.Structures.Model.ModelObject))

@@ -16,9 +16,8 @@ Public Class DralavikCatalogPartType79_37
     End Sub
 
     Public Overrides Function GetLdim() As Double
-        ' The length is the Lmax of this part number's entry in the selected catalogue. CType
-        ' throws InvalidCastException if that catalogue's database is not a CustomPart3DdataDB.
-        Return CType(modVelvavex4TsDb.DimDataDb(data.Catalog), Database.CustomPart3DdataDB).LiDB_GetType79_37(data.PartNo, 1).Lmax
+        ' The length is the Lmax of this part number's entry in the selected catalogue.
+        Return modVelvavex4TsDb.DimDataDb(data.Catalog).LiDB_GetType79_37(data.PartNo, 1).Lmax
     End Function
 
     Public Overrides Sub CreatePart(ByVal objList As List(Of Tekla.Structures.Model.ModelObject))

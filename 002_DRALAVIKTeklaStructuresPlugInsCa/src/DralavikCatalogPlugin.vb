@@ -105,7 +105,7 @@ Public MustInherit Class DralavikCatalogPluginBasePartno
 
         Try
             Using cmd As DbCommand = DimDataDb(data.Catalog).CreateDbCommandObject(sSQLcmd)
-                Using reader As DbDataReader = CType(DimDataDb(data.Catalog), CustomPart3DdataDB).CreateDbDataReader(cmd)
+                Using reader As DbDataReader = DimDataDb(data.Catalog).CreateDbDataReader(cmd)
                     If (reader.HasRows) Then
                         ' Only the first matching type row is used.
                         If (reader.Read()) Then
@@ -113,7 +113,7 @@ Public MustInherit Class DralavikCatalogPluginBasePartno
 
                             '******SPECIAL*****, alle auf ersten fall(defaultfall) einstellen
 
-                            Dim LiTable As Object = CType(DimDataDb(data.Catalog), CustomPart3DdataDB).LiDB_GetTypeNoList(reader("TypSchluessel"), reader("TabName"), reader("BlockPos"), reader("Edim"), reader("Ldim"), -1.0)
+                            Dim LiTable As Object = DimDataDb(data.Catalog).LiDB_GetTypeNoList(reader("TypSchluessel"), reader("TabName"), reader("BlockPos"), reader("Edim"), reader("Ldim"), -1.0)
                             ' Column 0 is the default case. Rows 0 to 6 hold the type number,
                             ' then min and max of block position, E and L.
                             p1_TypNr = LiTable(0, 0)

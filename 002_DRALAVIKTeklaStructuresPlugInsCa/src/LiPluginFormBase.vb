@@ -107,14 +107,14 @@ Partial Public Class LiPluginFormBase
         tmp_SQL = "SELECT * FROM DralavikTypes where ( TypSchluessel = '" & Typschluessel.Replace("'", "''") & "' )"
         Try
             Using cmd As Common.DbCommand = DimDataDb(Catalog).CreateDbCommandObject(tmp_SQL)
-                Using rdr As Common.DbDataReader = CType(DimDataDb(Catalog), Global.DRALAVIK.Catalog.ThreeD.Database.Database.CustomPart3DdataDB).CreateDbDataReader(cmd)
+                Using rdr As Common.DbDataReader = DimDataDb(Catalog).CreateDbDataReader(cmd)
                     If rdr.HasRows = True Then
                         If rdr.Read Then
                             ' mydata_array is two-dimensional. The first index is the field: 0
                             ' part number, 1/2 block position min/max, 3/4 Edim min/max, 5/6 Ldim
                             ' min/max. The second index is the part. Only the first matching
                             ' DralavikTypes row is used.
-                            mydata_array = CType(DimDataDb(Catalog), Global.DRALAVIK.Catalog.ThreeD.Database.Database.CustomPart3DdataDB).LiDB_GetTypeNoList(rdr.Item("TypSchluessel"), rdr.Item("TabName"), rdr.Item("BlockPos"), rdr.Item("Edim"), rdr.Item("Ldim"), -1.0)
+                            mydata_array = DimDataDb(Catalog).LiDB_GetTypeNoList(rdr.Item("TypSchluessel"), rdr.Item("TabName"), rdr.Item("BlockPos"), rdr.Item("Edim"), rdr.Item("Ldim"), -1.0)
                             SelDia.PartNumberListBox.Items.Clear()
                             For i = LBound(mydata_array, 2) To UBound(mydata_array, 2)
                                 SelDia.PartNumberListBox.Items.Add(mydata_array(0, i))

@@ -19,7 +19,7 @@ Module LiType11
 
         ' -1- Punkte der Kontur definieren
         P(0).x = 0
-        TypeData11 = (CType(modVelvavex4TsDb.DimDataDb(strCatalog), DRALAVIK.Catalog.ThreeD.Database.Database.CustomPart3DdataDB).LiDB_GetType11(strLiArtikel))
+        TypeData11 = (modVelvavex4TsDb.DimDataDb(strCatalog).LiDB_GetType11(strLiArtikel))
         DimE_Typ11 = TypeData11.e
 
         ' The profile lies in the y-z plane at x = -d/2 and is extruded d deep. It is symmetric

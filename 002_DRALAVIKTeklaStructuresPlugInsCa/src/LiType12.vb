@@ -43,9 +43,9 @@ Module LiType12
 
             ' All three records are read whichever branch runs below. TypeData12_9 is needed in
             ' both branches.
-            TypeData11 = CType(modVelvavex4TsDb.DimDataDb(strCatalog), DRALAVIK.Catalog.ThreeD.Database.Database.CustomPart3DdataDB).LiDB_GetType11(strLiArtikel_S9)
-            TypeData12_9 = CType(modVelvavex4TsDb.DimDataDb(strCatalog), DRALAVIK.Catalog.ThreeD.Database.Database.CustomPart3DdataDB).LiDB_GetType12_9(strLiArtikel_SP)
-            TypeData71 = CType(modVelvavex4TsDb.DimDataDb(strCatalog), DRALAVIK.Catalog.ThreeD.Database.Database.CustomPart3DdataDB).LiDB_GetType71(strLiArtikel_Bol)
+            TypeData11 = modVelvavex4TsDb.DimDataDb(strCatalog).LiDB_GetType11(strLiArtikel_S9)
+            TypeData12_9 = modVelvavex4TsDb.DimDataDb(strCatalog).LiDB_GetType12_9(strLiArtikel_SP)
+            TypeData71 = modVelvavex4TsDb.DimDataDb(strCatalog).LiDB_GetType71(strLiArtikel_Bol)
 
             If GlobalVars.WithType_71_72 Then
                 LiType71.Li71m(strCatalog, strLiArtikel_Bol, objList)
@@ -147,7 +147,7 @@ Module LiType12
 
         Dim TypeData11 As DRALAVIK.Catalog.ThreeD.DataStructures.TYPE11
 
-        TypeData11 = CType(modVelvavex4TsDb.DimDataDb(strCatalog), DRALAVIK.Catalog.ThreeD.Database.Database.CustomPart3DdataDB).LiDB_GetType11(strLiArtikel)
+        TypeData11 = modVelvavex4TsDb.DimDataDb(strCatalog).LiDB_GetType11(strLiArtikel)
         LiLaenge = TypeData11.e
         LiLage = 0
         'Schrauben
@@ -189,7 +189,7 @@ Module LiType12
         Dim oeseObj As Tekla.Structures.Model.Part
         Dim TypeData12_9 As DRALAVIK.Catalog.ThreeD.DataStructures.TYPE12_9
 
-        TypeData12_9 = CType(modVelvavex4TsDb.DimDataDb(strCatalog), DRALAVIK.Catalog.ThreeD.Database.Database.CustomPart3DdataDB).LiDB_GetType12_9(strLiArtikel)
+        TypeData12_9 = modVelvavex4TsDb.DimDataDb(strCatalog).LiDB_GetType12_9(strLiArtikel)
 
         '____________________
 

@@ -95,7 +95,7 @@ Module LiType16
         Dim objSchraube As DRALAVIK.Catalog.ThreeD.DataStructures.TYPE11
 
         Dim dim1 As DRALAVIK.Catalog.ThreeD.DataStructures.TYPE16
-        dim1 = CType(modVelvavex4TsDb.DimDataDb(strCatalog), CustomPart3DdataDB).LiDB_GetType16(strLiArtikel)
+        dim1 = modVelvavex4TsDb.DimDataDb(strCatalog).LiDB_GetType16(strLiArtikel)
 
         ' tmp keeps the requested length, because LiEMass is overwritten for the nested part and
         ' restored afterwards.
@@ -152,7 +152,7 @@ Module LiType16
             ' The nested part key reuses characters 3 and 4 of the article, e.g. "1620xyz" gives
             ' "112015".
             LiKoMC = "11" & Mid(strLiArtikel, 3, 2) & "15"
-            objSchraube = CType(modVelvavex4TsDb.DimDataDb(strCatalog), CustomPart3DdataDB).LiDB_GetType11(LiKoMC)
+            objSchraube = modVelvavex4TsDb.DimDataDb(strCatalog).LiDB_GetType11(LiKoMC)
             ' The nested length is its catalog e shifted by dim1.e minus the requested length,
             ' e.g. 200 + (500 - 600) = 100.
             LiEMass = objSchraube.e + (dim1.e - tmp)
@@ -267,7 +267,7 @@ Module LiType16
         Dim objMutter As DRALAVIK.Catalog.ThreeD.DataStructures.TYPE11
 
         Dim dim1 As DRALAVIK.Catalog.ThreeD.DataStructures.TYPE16_25
-        dim1 = CType(modVelvavex4TsDb.DimDataDb(strCatalog), CustomPart3DdataDB).LiDB_GetType16_25(strLiArtikel)
+        dim1 = modVelvavex4TsDb.DimDataDb(strCatalog).LiDB_GetType16_25(strLiArtikel)
 
         ' muttertmp keeps the requested length, because LiEMass is reused for the nested part and
         ' restored after it.
@@ -334,7 +334,7 @@ Module LiType16
 
         ' The nut key uses characters 3, 4 and 6 of the article, e.g. "1620250" gives "112015".
         LiKoSC = "11" & Mid(strLiArtikel, 3, 2) & "1" & Mid(strLiArtikel, 6, 1)
-        objMutter = CType(modVelvavex4TsDb.DimDataDb(strCatalog), CustomPart3DdataDB).LiDB_GetType11(LiKoSC)
+        objMutter = modVelvavex4TsDb.DimDataDb(strCatalog).LiDB_GetType11(LiKoSC)
         LiEMass = objMutter.e - muttertmp + dim1.e
 
         p(0).x = 0

@@ -12,7 +12,7 @@ Module LiType18
         Dim p(10) As TypeDefs.Vector
 
         Dim dim1 As TYPE18
-        dim1 = CType(modVelvavex4TsDb.DimDataDb(strCatalog), CustomPart3DdataDB).LiDB_GetType18(strLiArtikel)
+        dim1 = modVelvavex4TsDb.DimDataDb(strCatalog).LiDB_GetType18(strLiArtikel)
 
         ' A zero length means none was given, so the catalog E is used.
         If LiEMass = 0 Then LiEMass = dim1.E

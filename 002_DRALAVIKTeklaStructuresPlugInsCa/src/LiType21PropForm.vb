@@ -29,9 +29,8 @@ Public Class DralavikCatalogPartType22 : Inherits DralavikCatalogPluginBasePartn
     End Sub
 
     Public Overrides Function GetEdim() As Double
-        ' Offset e of this part number from the catalog database; CType throws
-        ' InvalidCastException if this catalog's database is not a CustomPart3DdataDB.
-        Return CType(DimDataDb(Me.data.Catalog), DRALAVIK.Catalog.ThreeD.Database.Database.CustomPart3DdataDB).LiDB_GetType22(Me.data.PartNo).e
+        ' Offset e of this part number from the catalog database.
+        Return DimDataDb(Me.data.Catalog).LiDB_GetType22(Me.data.PartNo).e
     End Function
 
     Public Overrides Sub CreatePart(objList As List(Of ModelObject))
@@ -51,7 +50,7 @@ Public Class DralavikCatalogPartType21 : Inherits DralavikCatalogPluginBasePartn
     End Function
 
     Public Overrides Function GetEdim() As Double
-        Return CType(DimDataDb(Me.data.Catalog), DRALAVIK.Catalog.ThreeD.Database.Database.CustomPart3DdataDB).LiDB_GetType21(Me.data.PartNo).e
+        Return DimDataDb(Me.data.Catalog).LiDB_GetType21(Me.data.PartNo).e
     End Function
 
     Public Overrides Sub CreatePart(objList As List(Of ModelObject))

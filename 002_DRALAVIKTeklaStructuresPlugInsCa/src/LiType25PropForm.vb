@@ -54,10 +54,8 @@ Public Class DralavikCatalogPartType26
     End Sub
 
     Public Overrides Function GetEdim() As Double
-        ' DirectCast throws InvalidCastException if the database for data.Catalog is not a
-        ' CustomPart3DdataDB. The default mounting dimension is the x field of the part number's
-        ' type 26 record.
-        Return ((DirectCast(modVelvavex4TsDb.DimDataDb(data.Catalog), Global.DRALAVIK.Catalog.ThreeD.Database.Database.CustomPart3DdataDB)).LiDB_GetType26(data.PartNo).x)
+        ' The default mounting dimension is the x field of the part number's type 26 record.
+        Return ((modVelvavex4TsDb.DimDataDb(data.Catalog)).LiDB_GetType26(data.PartNo).x)
     End Function
 
 

@@ -56,7 +56,7 @@ Friend Module LiType29
         '29er
         Dim Li As DataStructures.TYPE29_9
 
-        Li = CType(DimDataDb(strCatalog), CustomPart3DdataDB).LiDB_GetType29_9(strLiArtikel)
+        Li = DimDataDb(strCatalog).LiDB_GetType29_9(strLiArtikel)
         ' Any nonzero ManualInsert replaces the length passed in with the catalog value e,
         ' even when the caller supplied one.
         If (ManualInsert <> 0) Then
@@ -116,7 +116,7 @@ Friend Module LiType29
         '//=============================================================================================================
         '//Federstütze neu
         '//Funktionsdefinitionen
-        Li = CType(DimDataDb(strCatalog), CustomPart3DdataDB).LiDB_GetType29(strLiArtikel)
+        Li = DimDataDb(strCatalog).LiDB_GetType29(strLiArtikel)
         If LiEMass = 0 Then
             LiEMass = Li.E
         End If
@@ -185,7 +185,7 @@ Friend Module LiType29
         ' //=============================================================================================================
         ' //Federstütze
         ' //Funktionsdefinitionen
-        Li = CType(DimDataDb(strCatalog), CustomPart3DdataDB).LiDB_GetType29_OLD(strLiArtikel)
+        Li = DimDataDb(strCatalog).LiDB_GetType29_OLD(strLiArtikel)
         ' //Lastlage
         If (LiEMass = 0) Then
             LiEMass = Li.E

@@ -29,7 +29,7 @@ Friend Module LiType30
         '//=============================================================================================================
         '//Federbügel
         '//Funktionsdefinitionen
-        Li = CType(DimDataDb(strCatalog), CustomPart3DdataDB).LiDB_GetType30(strLiArtikel)
+        Li = DimDataDb(strCatalog).LiDB_GetType30(strLiArtikel)
 
         ' //Stange oben
         pt(0).x = 0

@@ -30,7 +30,7 @@ Friend Module LiType32
         '//Schweißpratze
 
         '//Funktionsdefinition
-        Li = CType(DimDataDb(strCatalog), CustomPart3DdataDB).LiDB_GetType32(strLiArtikel)
+        Li = DimDataDb(strCatalog).LiDB_GetType32(strLiArtikel)
 
         '//Schraube
         pt(0).x = 0

@@ -25,7 +25,7 @@ Friend Module LiType33
         '33er
         Dim Li As DataStructures.TYPE33
 
-        Li = CType(DimDataDb(strCatalog), CustomPart3DdataDB).LiDB_GetType33(strLiArtikel)
+        Li = DimDataDb(strCatalog).LiDB_GetType33(strLiArtikel)
 
         ' //Stange oben
         pt(0).x = 0

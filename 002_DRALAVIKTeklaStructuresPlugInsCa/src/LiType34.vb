@@ -26,14 +26,14 @@ Friend Module LiType34
 
         ' ne neue DB: evt. LiBreiteEing von Einfügung übernehmen
         ' die DB zeigt immer Durchschnitts-L für alle Durchmesser!
-        Li = CType(DimDataDb(strCatalog), CustomPart3DdataDB).LiDB_GetType34(strLiArtikel, LiBreiteEing)
+        Li = DimDataDb(strCatalog).LiDB_GetType34(strLiArtikel, LiBreiteEing)
         ' The catalog L is kept before LiBreiteEing may be replaced, because it is the
         ' reference width for the A and C adjustment below.
         dummy = Li.L
         If LiRohrDM = 0 Then
             ' Einfügepunkt ist an der Schraube
             ' Rohrdurchmesser wird über den Artikelstamm ermittelt
-            LiRohrDM = CType(DimDataDb(strCatalog), CustomPart3DdataDB).GetLiRohrDMFromClampNo(strLiArtikel)
+            LiRohrDM = DimDataDb(strCatalog).GetLiRohrDMFromClampNo(strLiArtikel)
         End If
         ' Without an entered width the catalog L is used, so A and C stay unchanged.
         If (LiBreiteEing = 0) Then

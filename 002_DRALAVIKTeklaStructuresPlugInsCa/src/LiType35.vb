@@ -29,7 +29,7 @@ Friend Module LiType35
 
         '//=============================================================================================================
         '//Tragarme
-        Li = CType(DimDataDb(strCatalog), CustomPart3DdataDB).LiDB_GetType35(strLiArtikel)
+        Li = DimDataDb(strCatalog).LiDB_GetType35(strLiArtikel)
         ' // Da: wird über Analysis erledigt
         ' Flansch
         LiBHT = Li.e

@@ -50,7 +50,7 @@ Module LiType41
         Dim k As Double
 
         LiLength = 6
-        Dim Li41 As TYPE41_1 = CType(DimDataDb(strCatalog), Database.CustomPart3DdataDB).LiDB_GetType41_1(strLiArtikel)
+        Dim Li41 As TYPE41_1 = DimDataDb(strCatalog).LiDB_GetType41_1(strLiArtikel)
         ALength = Li41.a
         B = Li41.g
         RPlate1 = Li41.r
@@ -167,7 +167,7 @@ Module LiType41
         Dim r As Double
 
         LiLength = 6
-        Dim Li43 As TYPE41_3 = CType(DimDataDb(strCatalog), Database.CustomPart3DdataDB).LiDB_GetType41_3(strLiArtikel)
+        Dim Li43 As TYPE41_3 = DimDataDb(strCatalog).LiDB_GetType41_3(strLiArtikel)
 
         ' Converts degrees to radians. For example, a1 = 30 gives about 0.5236.
         Ra1 = Li43.a1 * Math.PI / 180

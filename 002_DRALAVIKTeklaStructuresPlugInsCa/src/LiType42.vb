@@ -30,7 +30,7 @@ Module LiType42
         Dim Zylinder As ModelObject
         Dim A As Double
 
-        Dim Li42_00 As TYPE4200 = CType(DimDataDb(strCatalog), Database.CustomPart3DdataDB).LiDB_GetType4200(strLiArtikel)
+        Dim Li42_00 As TYPE4200 = DimDataDb(strCatalog).LiDB_GetType4200(strLiArtikel)
         A = Li42_00.B
 
         Corner(0).x = -A / 2
@@ -54,7 +54,7 @@ Module LiType42
         Dim Zylinder As ModelObject
         Dim A As Double
 
-        Dim Li42_17 As TYPE42_17 = CType(DimDataDb(strCatalog), Database.CustomPart3DdataDB).LiDB_GetType42_17(strLiArtikel)
+        Dim Li42_17 As TYPE42_17 = DimDataDb(strCatalog).LiDB_GetType42_17(strLiArtikel)
         A = Li42_17.a
 
 
@@ -89,8 +89,8 @@ Module LiType42
         Dim E As Double
         Dim c As Double
 
-        Dim Li42 As TYPE42 = CType(DimDataDb(strCatalog), Database.CustomPart3DdataDB).LiDB_GetType42(strLiArtikel)
-        RohrDM = CType(DimDataDb(strCatalog), Database.CustomPart3DdataDB).GetLiRohrDMFromClampNo(strLiArtikel)
+        Dim Li42 As TYPE42 = DimDataDb(strCatalog).LiDB_GetType42(strLiArtikel)
+        RohrDM = DimDataDb(strCatalog).GetLiRohrDMFromClampNo(strLiArtikel)
         S = Li42.s
         ' A and B are both read from Li42.B, so the strap's x offset and its profile width are
         ' the same value.

@@ -33,8 +33,8 @@ Module LiType43
         Dim D2 As Double
 
         Dim Zylinder As ModelObject
-        Dim Li43 As TYPE43 = CType(DimDataDb(strCatalog), Database.CustomPart3DdataDB).LiDB_GetType43(strLiArtikel)
-        RohrDM = CType(DimDataDb(strCatalog), Database.CustomPart3DdataDB).GetLiRohrDMFromClampNo(strLiArtikel)
+        Dim Li43 As TYPE43 = DimDataDb(strCatalog).LiDB_GetType43(strLiArtikel)
+        RohrDM = DimDataDb(strCatalog).GetLiRohrDMFromClampNo(strLiArtikel)
 
         S = Li43.s
         B = Li43.B

@@ -42,9 +42,9 @@ Friend Module LiType44
 
 
         Dim Type44t5 As DRALAVIK.Catalog.ThreeD.DataStructures.TYPE44_5 _
-            = DirectCast(modVelvavex4TsDb.DimDataDb(strCatalog), DRALAVIK.Catalog.ThreeD.Database.Database.CustomPart3DdataDB) _
+            = modVelvavex4TsDb.DimDataDb(strCatalog) _
             .LiDB_GetType44_5(strLiArtikel)
-        LiRohrDM = DirectCast(modVelvavex4TsDb.DimDataDb(strCatalog), DRALAVIK.Catalog.ThreeD.Database.Database.CustomPart3DdataDB).GetLiRohrDMFromClampNo(strLiArtikel)
+        LiRohrDM = modVelvavex4TsDb.DimDataDb(strCatalog).GetLiRohrDMFromClampNo(strLiArtikel)
 
         s3 = Type44t5.C4
         ' Wi0 is the radius of the arc through contour points 0, 4 and 3 below, with chord a1
@@ -339,7 +339,7 @@ Friend Module LiType44
         Dim KonturPoint1, KonturPoint2, KonturPoint3, KonturPoint4, KonturPoint5 As Tekla.Structures.Model.ContourPoint
         Dim objPL As Tekla.Structures.Model.PolyBeam
 
-        Dim Type44 As DRALAVIK.Catalog.ThreeD.DataStructures.TYPE44 = DirectCast(modVelvavex4TsDb.DimDataDb(strCatalog), DRALAVIK.Catalog.ThreeD.Database.Database.CustomPart3DdataDB) _
+        Dim Type44 As DRALAVIK.Catalog.ThreeD.DataStructures.TYPE44 = modVelvavex4TsDb.DimDataDb(strCatalog) _
                     .LiDB_GetType44(strLiArtikel)
 
         ' Body outline lies in the plane x = BE/2 and is extruded BE deep. It is h wide at the

@@ -19,10 +19,10 @@ Friend Module LiType45
         ' LiBreiteEing is passed before its default is applied, so the lookup receives 0.0
         ' when the caller omits it.
         Dim Type45 As DRALAVIK.Catalog.ThreeD.DataStructures.TYPE45 _
-            = DirectCast(modVelvavex4TsDb.DimDataDb(strCatalog), DRALAVIK.Catalog.ThreeD.Database.Database.CustomPart3DdataDB) _
+            = modVelvavex4TsDb.DimDataDb(strCatalog) _
             .LiDB_GetType45(strLiArtikel, LiBreiteEing)
 
-        If LiRohrDM = 0.0 Then LiRohrDM = DirectCast(modVelvavex4TsDb.DimDataDb(strCatalog), DRALAVIK.Catalog.ThreeD.Database.Database.CustomPart3DdataDB).GetLiRohrDMFromClampNo(strLiArtikel)
+        If LiRohrDM = 0.0 Then LiRohrDM = modVelvavex4TsDb.DimDataDb(strCatalog).GetLiRohrDMFromClampNo(strLiArtikel)
         If LiBreiteEing = 0.0 Then LiBreiteEing = Type45.l
         Koordinaten(0).x = -Type45.F / 2 - Type45.s
         Koordinaten(0).y = -Type45.l / 2 - Type45.c

@@ -35,7 +35,7 @@ Friend Module LiType49
     Public Sub Li_49_0(ByVal strCatalog As String, ByVal strLiArtikel As String, ByVal objs As List(Of ModelObject))
         Dim P(15) As TypeDefs.Vector
         Dim hp As ModelObject
-        Dim db As CustomPart3DdataDB = CType(DimDataDb(strCatalog), CustomPart3DdataDB)
+        Dim db As CustomPart3DdataDB = DimDataDb(strCatalog)
         Dim _Type49_0 As TYPE49_0 = db.LiDB_GetType49_0(strLiArtikel)
         ' The outline starts at y = -(100 + 3)/2 = -51.5 whatever the catalog data.
         Dim max_y As Double = 100
@@ -62,14 +62,14 @@ Friend Module LiType49
     ''' from the database.
     ''' </summary>
     Public Sub Li_49_1(ByVal strCatalog As String, ByVal strLiArtikel As String, ByVal objs As List(Of ModelObject), Optional ByVal LiRohrDM As Double = 0)
-        Dim db As CustomPart3DdataDB = CType(DimDataDb(strCatalog), CustomPart3DdataDB)
+        Dim db As CustomPart3DdataDB = DimDataDb(strCatalog)
         Dim P(15) As TypeDefs.Vector
         Dim hp As ModelObject
         Dim _Type49_1 As TYPE49_1 = db.LiDB_GetType49_1(strLiArtikel)
 
         ' Zero means not given, so the diameter is then read from the database for this article. A
         ' real zero cannot be passed.
-        If LiRohrDM = 0 Then LiRohrDM = CType(DimDataDb(strCatalog), CustomPart3DdataDB).GetLiRohrDMFromClampNo(strLiArtikel)
+        If LiRohrDM = 0 Then LiRohrDM = DimDataDb(strCatalog).GetLiRohrDMFromClampNo(strLiArtikel)
 
 
         ' P(10) fixes x = -a/2 and the pipe-centre height e used below.
@@ -165,7 +165,7 @@ Friend Module LiType49
     ''' </summary>
     Public Sub Li_49_2(ByVal strCatalog As String, ByVal strLiArtikel As String, ByVal objs As List(Of ModelObject), Optional ByVal LiRohrDM As Double = 0)
         Dim Zapfen1 As String
-        Dim db As CustomPart3DdataDB = CType(DimDataDb(strCatalog), CustomPart3DdataDB)
+        Dim db As CustomPart3DdataDB = DimDataDb(strCatalog)
         ' Substring is 0-based, so Zapfen1 is everything from the seventh character on. It must
         ' equal one of the G codes below exactly to add the extra copies.
         Zapfen1 = strLiArtikel.Substring(6, Len(strLiArtikel) - 6)
@@ -175,7 +175,7 @@ Friend Module LiType49
         Dim _Type49_2 As TYPE49_2 = db.LiDB_GetType49_2(strLiArtikel)
 
         ' As in Li_49_1, zero means the diameter is read from the database.
-        If LiRohrDM = 0 Then LiRohrDM = CType(DimDataDb(strCatalog), CustomPart3DdataDB).GetLiRohrDMFromClampNo(strLiArtikel)
+        If LiRohrDM = 0 Then LiRohrDM = DimDataDb(strCatalog).GetLiRohrDMFromClampNo(strLiArtikel)
 
         ' Type49_2
         Dim keil_l As Double

@@ -7,7 +7,7 @@ Module LiType51
         Dim beamXY_DimPnt(8) As TypeDefs.Vector
         Dim P As Tekla.Structures.Model.ModelObject = Nothing
         Dim CP As Tekla.Structures.Model.ContourPlate
-        Dim typ51 As DRALAVIK.Catalog.ThreeD.DataStructures.TYPE51 = CType(modVelvavex4TsDb.DimDataDb(strCatalog), DRALAVIK.Catalog.ThreeD.Database.Database.CustomPart3DdataDB).LiDB_GetType51(strLiArtikel)
+        Dim typ51 As DRALAVIK.Catalog.ThreeD.DataStructures.TYPE51 = modVelvavex4TsDb.DimDataDb(strCatalog).LiDB_GetType51(strLiArtikel)
 
         ' The base starts e below the origin, so e lowers the whole section.
         beamXY_DimPnt(0).x = -typ51.B / 2

@@ -5,7 +5,7 @@ Module LiType52
         Dim beamXY_DimPnt(8) As TypeDefs.Vector
         Dim P As Tekla.Structures.Model.ModelObject = Nothing
         Dim CP As Tekla.Structures.Model.ContourPlate
-        Dim typ52 As DRALAVIK.Catalog.ThreeD.DataStructures.TYPE52 = CType(modVelvavex4TsDb.DimDataDb(strCatalog), DRALAVIK.Catalog.ThreeD.Database.Database.CustomPart3DdataDB).LiDB_GetType52(strLiArtikel)
+        Dim typ52 As DRALAVIK.Catalog.ThreeD.DataStructures.TYPE52 = modVelvavex4TsDb.DimDataDb(strCatalog).LiDB_GetType52(strLiArtikel)
 
         '============= Platte ======================================================================
         beamXY_DimPnt(0).x = -typ52.B / 2

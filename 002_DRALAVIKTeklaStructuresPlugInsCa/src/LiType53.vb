@@ -20,7 +20,7 @@ Module LiType53
         Dim CP As Tekla.Structures.Model.ContourPlate
         Dim P As Tekla.Structures.Model.ModelObject = Nothing
         Dim beamXY_DimPnt(15) As TypeDefs.Vector
-        Dim typ53 As DRALAVIK.Catalog.ThreeD.DataStructures.TYPE53_19 = CType(modVelvavex4TsDb.DimDataDb(strCatalog), DRALAVIK.Catalog.ThreeD.Database.Database.CustomPart3DdataDB).LiDB_GetType53_19(strLiArtikel)
+        Dim typ53 As DRALAVIK.Catalog.ThreeD.DataStructures.TYPE53_19 = modVelvavex4TsDb.DimDataDb(strCatalog).LiDB_GetType53_19(strLiArtikel)
         Dim hdf As Double
         ' A nonzero value set by Li_53_29 replaces the catalogue h, which is also the back plate
         ' width along x.
@@ -256,14 +256,14 @@ Module LiType53
 
         Ages = typ53.Ages
         Dim strArtikel As String = strLiArtikel
-        typ53 = CType(modVelvavex4TsDb.DimDataDb(strCatalog), DRALAVIK.Catalog.ThreeD.Database.Database.CustomPart3DdataDB).LiDB_GetType53_29(strLiArtikel)
+        typ53 = modVelvavex4TsDb.DimDataDb(strCatalog).LiDB_GetType53_29(strLiArtikel)
         TYP53_29_X = typ53.h
 
         ' Forces the fifth character to "1" so both the lookup and the Li53 routing reach the 19
         ' variant. Only the first six characters are kept, e.g. "xxxx2y" becomes "xxxx1y".
         strLiArtikel = Left(strLiArtikel, 4) & "1" & Mid(strLiArtikel, 6, 1)
 
-        Dim typ53_19 As DRALAVIK.Catalog.ThreeD.DataStructures.TYPE53_19 = CType(modVelvavex4TsDb.DimDataDb(strCatalog), DRALAVIK.Catalog.ThreeD.Database.Database.CustomPart3DdataDB).LiDB_GetType53_19(strLiArtikel)
+        Dim typ53_19 As DRALAVIK.Catalog.ThreeD.DataStructures.TYPE53_19 = modVelvavex4TsDb.DimDataDb(strCatalog).LiDB_GetType53_19(strLiArtikel)
 
         DimPkt(0).x = 0
         DimPkt(0).y = 0

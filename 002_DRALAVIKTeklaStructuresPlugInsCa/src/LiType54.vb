@@ -22,7 +22,7 @@ Module LiType54
 
         ' The pipe diameter is looked up first because the dispatch below and every sub-builder
         ' read LiRohrDM from the module field.
-        LiRohrDM = DirectCast(DimDataDb(strCatalog), CustomPart3DdataDB).GetLiRohrDMFromClampNo(strLiArtikel)
+        LiRohrDM = DimDataDb(strCatalog).GetLiRohrDMFromClampNo(strLiArtikel)
         LiHoehendiff = -LiRohrDM / 2
 
         '+++++++++++++++++++++++++++++
@@ -55,7 +55,7 @@ Module LiType54
         Dim P(15) As TypeDefs.Vector
         ' Dimensions for this article come from the catalog database. R.Rmax is used below as the
         ' outer radius and R.s as the plate thickness.
-        Dim R As DataStructures.TYPE54_19 = DirectCast(DimDataDb(strCatalog), CustomPart3DdataDB).LiDB_GetType54_19(strLiArtikel)
+        Dim R As DataStructures.TYPE54_19 = DimDataDb(strCatalog).LiDB_GetType54_19(strLiArtikel)
 
         Dim x As Double
         Dim yaa As Double, zaa As Double
@@ -183,7 +183,7 @@ Module LiType54
         Dim m1 As ModelObject = Nothing
         Dim Phi11 As Double, Phi12 As Double, Phi21 As Double, Phi22 As Double, zM4 As Double
 
-        Dim R As DataStructures.TYPE54_19 = DirectCast(DimDataDb(strCatalog), CustomPart3DdataDB).LiDB_GetType54_19(strLiArtikel)
+        Dim R As DataStructures.TYPE54_19 = DimDataDb(strCatalog).LiDB_GetType54_19(strLiArtikel)
         ' When ManualInsert is zero, LiEMass keeps the value left by an earlier call in this
         ' module.
         If ManualInsert <> 0 Then LiEMass = R.Rmax
@@ -259,13 +259,13 @@ Module LiType54
         Dim schnellspannobj As List(Of Tekla.Structures.Model.ModelObject),
             schnellspan_spiegelobj As List(Of Tekla.Structures.Model.ModelObject)
 
-        Dim R As DataStructures.TYPE54_29 = DirectCast(DimDataDb(strCatalog), CustomPart3DdataDB).LiDB_GetType54_29(strLiArtikel)
+        Dim R As DataStructures.TYPE54_29 = DimDataDb(strCatalog).LiDB_GetType54_29(strLiArtikel)
         If ManualInsert <> 0 Then LiEMass = R.Rmax
 
 
         '############################################
         strLiArtikel = "42" & Mid(strLiArtikel, 3, 2) & "19" ' Buegelschell-Typen
-        T42 = DirectCast(DimDataDb(strCatalog), CustomPart3DdataDB).LiDB_GetType42(strLiArtikel)
+        T42 = DimDataDb(strCatalog).LiDB_GetType42(strLiArtikel)
         pos42_Ref.x = -R.l / 2 + T42.B / 2
         pos42_Ref.y = -T42.e
         pos42_Ref.z = 0
@@ -299,11 +299,11 @@ Module LiType54
         Dim schnellspannobj As List(Of Tekla.Structures.Model.ModelObject),
             schnellspan_spiegelobj As List(Of Tekla.Structures.Model.ModelObject)
 
-        Dim R As DataStructures.TYPE54_29 = DirectCast(DimDataDb(strCatalog), CustomPart3DdataDB).LiDB_GetType54_29(strLiArtikel)
+        Dim R As DataStructures.TYPE54_29 = DimDataDb(strCatalog).LiDB_GetType54_29(strLiArtikel)
         If ManualInsert <> 0 Then LiEMass = R.Rmax
 
         strLiArtikel = "42" & Mid(strLiArtikel, 3, 2) & "19" ' Buegelschell-Typen
-        T42 = DirectCast(DimDataDb(strCatalog), CustomPart3DdataDB).LiDB_GetType42(strLiArtikel)
+        T42 = DimDataDb(strCatalog).LiDB_GetType42(strLiArtikel)
         pos42_Ref.x = -R.l / 2 + T42.B / 2
         pos42_Ref.y = -T42.e
         pos42_Ref.z = 0
@@ -338,10 +338,10 @@ Module LiType54
         Dim schnellspannobj As List(Of Tekla.Structures.Model.ModelObject),
             schnellspan_spiegelobj As List(Of Tekla.Structures.Model.ModelObject)
 
-        Dim R As DataStructures.TYPE54_39 = DirectCast(DimDataDb(strCatalog), CustomPart3DdataDB).LiDB_GetType54_39(strLiArtikel)
+        Dim R As DataStructures.TYPE54_39 = DimDataDb(strCatalog).LiDB_GetType54_39(strLiArtikel)
 
         strLiArtikel = "42" & Mid(strLiArtikel, 3, 2) & "19" ' Buegelschell-Typen
-        T42 = DirectCast(DimDataDb(strCatalog), CustomPart3DdataDB).LiDB_GetType42(strLiArtikel)
+        T42 = DimDataDb(strCatalog).LiDB_GetType42(strLiArtikel)
         pos42_Ref.x = -R.l / 2 + T42.B / 2
         pos42_Ref.y = -T42.e
         pos42_Ref.z = 0

@@ -22,8 +22,8 @@ Module LiType56
         Dim i As Integer, j As Integer, k As Integer
         Dim xr As TypeDefs.Vector, x As TypeDefs.Vector
 
-        PT53 = DirectCast(DimDataDb(strCatalog), CustomPart3DdataDB).LiDB_GetType56(strLiArtikel)
-        LiRohrDM = DirectCast(DimDataDb(strCatalog), CustomPart3DdataDB).GetLiRohrDMFromClampNo(strLiArtikel)
+        PT53 = DimDataDb(strCatalog).LiDB_GetType56(strLiArtikel)
+        LiRohrDM = DimDataDb(strCatalog).GetLiRohrDMFromClampNo(strLiArtikel)
 
         ' The pipe axis sits 50 above the base. For d = 100 it is at z = 100, leaving 50 below the
         ' cylinder.

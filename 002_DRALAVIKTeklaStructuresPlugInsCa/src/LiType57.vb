@@ -27,9 +27,9 @@ Module LiType57
         Dim Points(15) As Vector
 
         If ManualInsert Then
-            LiRohrDM = CType(DimDataDb(strCatalog), CustomPart3DdataDB).GetLiRohrDMFromClampNo(strLiArtikel)
+            LiRohrDM = DimDataDb(strCatalog).GetLiRohrDMFromClampNo(strLiArtikel)
         End If
-        Dim resType57 As TYPE57_11 = CType(DimDataDb(strCatalog), CustomPart3DdataDB).LiDB_GetType57_11(strLiArtikel, LiRohrDM)
+        Dim resType57 As TYPE57_11 = DimDataDb(strCatalog).LiDB_GetType57_11(strLiArtikel, LiRohrDM)
 
         If ManualInsert Then
             LiEMass = resType57.e
@@ -69,9 +69,9 @@ Module LiType57
         Dim dy As Double
 
         If ManualInsert Then
-            LiRohrDM = CType(DimDataDb(strCatalog), CustomPart3DdataDB).GetLiRohrDMFromClampNo(strLiArtikel)
+            LiRohrDM = DimDataDb(strCatalog).GetLiRohrDMFromClampNo(strLiArtikel)
         End If
-        Dim resType57 As TYPE57_12 = CType(DimDataDb(strCatalog), CustomPart3DdataDB).LiDB_GetType57_12(strLiArtikel, LiRohrDM)
+        Dim resType57 As TYPE57_12 = DimDataDb(strCatalog).LiDB_GetType57_12(strLiArtikel, LiRohrDM)
 
         If ManualInsert Then
             LiEMass = resType57.e

@@ -23,13 +23,13 @@ Module LiType58
     Public Sub Li_58_12(ByVal strCatalog As String, ByVal strLiArtikel As String, ByVal LiEMass As Double, ByVal objs As List(Of ModelObject), Optional ByVal LiRohrDM As Double = 0.0)
         Dim Points(15) As Vector
 
-        Dim resType58 As TYPE58_12 = CType(DimDataDb(strCatalog), CustomPart3DdataDB).LiDB_GetType58_12(strLiArtikel)
+        Dim resType58 As TYPE58_12 = DimDataDb(strCatalog).LiDB_GetType58_12(strLiArtikel)
 
         ' In this variant LiRohrDM = 0.0 is the signal to take Emax and look up LiRohrDM. With any
         ' nonzero LiRohrDM the passed LiEMass is kept, even if it is 0.
         If LiRohrDM = 0.0 Then
             LiEMass = resType58.Emax
-            LiRohrDM = CType(DimDataDb(strCatalog), CustomPart3DdataDB).GetLiRohrDMFromClampNo(strLiArtikel)
+            LiRohrDM = DimDataDb(strCatalog).GetLiRohrDMFromClampNo(strLiArtikel)
         End If
         '====================================
         Points(0).x = -resType58.a / 2
@@ -57,12 +57,12 @@ Module LiType58
     Public Sub Li_58_3456(ByVal strCatalog As String, ByVal strLiArtikel As String, ByVal LiEMass As Double, ByVal ManualInsert As Integer, ByVal objs As List(Of ModelObject), Optional ByVal LiRohrDM As Double = 0.0)
         Dim Points(15) As Vector
 
-        Dim resType58 As TYPE58_3456 = CType(DimDataDb(strCatalog), CustomPart3DdataDB).LiDB_GetType58_3456(strLiArtikel)
+        Dim resType58 As TYPE58_3456 = DimDataDb(strCatalog).LiDB_GetType58_3456(strLiArtikel)
 
         ' Here ManualInsert decides, not LiRohrDM, and Emin is taken instead of Emax.
         If ManualInsert Then
             LiEMass = resType58.Emin
-            LiRohrDM = CType(DimDataDb(strCatalog), CustomPart3DdataDB).GetLiRohrDMFromClampNo(strLiArtikel)
+            LiRohrDM = DimDataDb(strCatalog).GetLiRohrDMFromClampNo(strLiArtikel)
         End If
         '====================================
         Points(0).x = -resType58.a / 2

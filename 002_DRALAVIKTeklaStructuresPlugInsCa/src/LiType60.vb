@@ -20,7 +20,7 @@ Module LiType60
         Dim ContourPointP4 As ContourPoint
         '----------------------------------------------------------------------------- LiVstab ----
 
-        Dim resType60 As TYPE60 = CType(DimDataDb(strCatalog), CustomPart3DdataDB).LiDB_GetType60(strLiArtikel)
+        Dim resType60 As TYPE60 = DimDataDb(strCatalog).LiDB_GetType60(strLiArtikel)
         '====================================
         Points(0).x = 0
         Points(0).y = 0

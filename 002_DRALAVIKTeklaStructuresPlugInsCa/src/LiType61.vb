@@ -15,7 +15,7 @@ Module LiType61
         Dim I1 As Double
         '----------------------------------------------------------------------------- TYP61 (LiKonsole) ----
 
-        Dim resType61 As TYPE61 = CType(DimDataDb(strCatalog), CustomPart3DdataDB).LiDB_GetType61(strLiArtikel)
+        Dim resType61 As TYPE61 = DimDataDb(strCatalog).LiDB_GetType61(strLiArtikel)
         Dim Obj As ModelObject
 
         Dim e1 As Double = resType61.e

@@ -15,7 +15,7 @@ Module LiType62
         Dim Points(1) As Vector
         Dim NewObjPartType As ModelObject = Nothing
 
-        Dim resType62 As TYPE62 = CType(DimDataDb(strCatalog), CustomPart3DdataDB).LiDB_GetType62(strLiArtikel)
+        Dim resType62 As TYPE62 = DimDataDb(strCatalog).LiDB_GetType62(strLiArtikel)
         '====================================
         Points(0).x = 0
         Points(0).y = 0

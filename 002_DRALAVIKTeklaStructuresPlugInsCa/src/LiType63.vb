@@ -13,7 +13,7 @@ Module LiType63
     Public Sub Li63(ByVal strCatalog As String, ByVal strLiArtikel As String, ByVal objs As List(Of ModelObject))
         Dim Points(1) As Vector
 
-        Dim resType63 As TYPE63 = CType(DimDataDb(strCatalog), CustomPart3DdataDB).LiDB_GetType63(strLiArtikel)
+        Dim resType63 As TYPE63 = DimDataDb(strCatalog).LiDB_GetType63(strLiArtikel)
 
         Points(0).x = 0
         Points(0).y = 0

@@ -14,7 +14,7 @@ Module LiType64
 
         Dim Points(1) As Vector
 
-        Dim resType64 As TYPE64 = CType(DimDataDb(strCatalog), CustomPart3DdataDB).LiDB_GetType64(strLiArtikel)
+        Dim resType64 As TYPE64 = DimDataDb(strCatalog).LiDB_GetType64(strLiArtikel)
 
         Points(0).x = 0
         Points(0).y = 0

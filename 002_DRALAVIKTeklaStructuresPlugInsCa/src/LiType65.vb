@@ -14,7 +14,7 @@ Module LiType65
 
         Dim Points(7) As Vector
 
-        Dim resType65 As TYPE65 = CType(DimDataDb(strCatalog), CustomPart3DdataDB).LiDB_GetType65(strLiArtikel)
+        Dim resType65 As TYPE65 = DimDataDb(strCatalog).LiDB_GetType65(strLiArtikel)
 
         Points(0).x = 0
         Points(0).y = 0

@@ -7,7 +7,7 @@ Module LiType70
             Li70_OLD(strCatalog, strLiArtikel, objs)
         Else
             '============= Bis V1.4 HACK ===================
-            Dim resType70 As DRALAVIK.Catalog.ThreeD.DataStructures.TYPE70 = CType(DimDataDb(strCatalog), DRALAVIK.Catalog.ThreeD.Database.Database.CustomPart3DdataDB).LiDB_GetType70(strLiArtikel)
+            Dim resType70 As DRALAVIK.Catalog.ThreeD.DataStructures.TYPE70 = DimDataDb(strCatalog).LiDB_GetType70(strLiArtikel)
             ' A Variante other than 1 or 2 adds nothing to objs.
             Select Case resType70.Variante
                 Case 1 '---- Eckig ----
@@ -21,7 +21,7 @@ Module LiType70
     Public Sub Li70_OLD(ByVal strCatalog As String, ByVal strLiArtikel As String, ByVal objs As System.Collections.Generic.List(Of Tekla.Structures.Model.ModelObject))
         Dim Points(7) As TypeDefs.Vector
         Dim TChapeauInf As Double
-        Dim resType70 As DRALAVIK.Catalog.ThreeD.DataStructures.TYPE70_OLD = CType(modVelvavex4TsDb.DimDataDb(strCatalog), DRALAVIK.Catalog.ThreeD.Database.Database.CustomPart3DdataDB).LiDB_GetType70_OLD(strLiArtikel)
+        Dim resType70 As DRALAVIK.Catalog.ThreeD.DataStructures.TYPE70_OLD = modVelvavex4TsDb.DimDataDb(strCatalog).LiDB_GetType70_OLD(strLiArtikel)
 
         ' This is a single cylinder from z = 0 up to t.
         TChapeauInf = resType70.t

@@ -34,7 +34,7 @@ Module LiType71
         '----------------------------------------------------------------------------- TYP71 (LiKlemm) ----
 
         Obj = Nothing
-        resType71 = CType(DimDataDb(strCatalog), CustomPart3DdataDB).LiDB_GetType71(strLiArtikel)
+        resType71 = DimDataDb(strCatalog).LiDB_GetType71(strLiArtikel)
         EdimTyp71 = resType71.e
         ' This sets a module-wide value as a side effect that survives after the call.
         HaengerN = resType71.n

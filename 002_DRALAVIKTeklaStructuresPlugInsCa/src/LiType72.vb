@@ -16,7 +16,7 @@ Module LiType72
 
         '----------------------------------------------------------------------------- LiWiegenfusslager ----
 
-        Dim resType72 As TYPE72 = CType(DimDataDb(strCatalog), CustomPart3DdataDB).LiDB_GetType72(strLiArtikel)
+        Dim resType72 As TYPE72 = DimDataDb(strCatalog).LiDB_GetType72(strLiArtikel)
         '====================================
         Points(0).x = -resType72.B / 2
         Points(0).y = -resType72.B / 2

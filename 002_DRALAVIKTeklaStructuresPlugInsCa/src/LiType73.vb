@@ -16,7 +16,7 @@ Module LiType73
 
         Dim TYP73 As DataStructures.TYPE73
 
-        TYP73 = DirectCast(DimDataDb(strCatalog), Database.Database.CustomPart3DdataDB).LiDB_GetType73(strLiArtikel)
+        TYP73 = DimDataDb(strCatalog).LiDB_GetType73(strLiArtikel)
 
         ' Corners are filled in the order 0, 3, 2, 1 so each one copies a neighbour, yet the array
         ' still runs round the outline.

@@ -12,7 +12,7 @@ Module LiType74
         Dim a(15) As TypeDefs.Vector
         Dim TYP74 As DataStructures.TYPE74
 
-        TYP74 = DirectCast(DimDataDb(strCatalog), Database.Database.CustomPart3DdataDB).LiDB_GetType74(strLiArtikel)
+        TYP74 = DimDataDb(strCatalog).LiDB_GetType74(strLiArtikel)
 
         a(0).x = -TYP74.a / 2
         a(0).y = -TYP74.a / 2

@@ -19,7 +19,7 @@ Module LiType75
 
         Dim TYP75 As DataStructures.TYPE75
 
-        TYP75 = DirectCast(DimDataDb(strCatalog), Database.Database.CustomPart3DdataDB).LiDB_GetType75(strLiArtikel)
+        TYP75 = DimDataDb(strCatalog).LiDB_GetType75(strLiArtikel)
 
         e = TYP75.e
         ' Local c reaches the arc centre, not the lowest point. With a = 40, TYP75.c = 60 and e =

@@ -61,7 +61,7 @@ Module LiType76
         ' faces of the two cuboids sit L1 apart at x = -L1/2 and +L1/2.
         Dim L1 As Double = 100  'mm
 
-        TYP760 = DirectCast(DimDataDb(strCatalog), Database.Database.CustomPart3DdataDB).LiDB_GetType760(strLiArtikel)
+        TYP760 = DimDataDb(strCatalog).LiDB_GetType760(strLiArtikel)
 
         ' Zero width means 100. breite2 is an Integer, so other widths are rounded, with halves
         ' going to even: 100.5 becomes 100 and 101.5 becomes 102.
@@ -158,7 +158,7 @@ Module LiType76
 
         Dim TYP761 As DataStructures.TYPE761
 
-        TYP761 = DirectCast(DimDataDb(strCatalog), Database.Database.CustomPart3DdataDB).LiDB_GetType761(strLiArtikel)
+        TYP761 = DimDataDb(strCatalog).LiDB_GetType761(strLiArtikel)
 
         ' Only when the sixth character is "6" does the passed width become the profile length. A
         ' zero width still falls back to Lmax.

@@ -18,13 +18,13 @@ Module LiType77
         Dim e1 As Double
         Dim TYP77 As DataStructures.TYPE77
 
-        TYP77 = DirectCast(DimDataDb(strCatalog), Database.Database.CustomPart3DdataDB).LiDB_GetType77(strLiArtikel)
+        TYP77 = DimDataDb(strCatalog).LiDB_GetType77(strLiArtikel)
 
         e1 = TYP77.e
 
         ' Zero means no diameter was passed, so it is derived from the clamp number.
         If LiRohrDM = 0 Then
-            With DirectCast(DimDataDb(strCatalog), Database.Database.CustomPart3DdataDB)
+            With DimDataDb(strCatalog)
                 LiRohrDM = .GetLiRohrDMFromClampNo(strLiArtikel)
             End With
         End If

@@ -18,7 +18,7 @@ Module LiType78
 
         Dim eingabebreite As Double = 0
 
-        TYP78 = DirectCast(DimDataDb(strCatalog), Database.Database.CustomPart3DdataDB).LiDB_GetType78(strLiArtikel, eingabebreite)
+        TYP78 = DimDataDb(strCatalog).LiDB_GetType78(strLiArtikel, eingabebreite)
         eingabebreite = TYP78.B
         ' Any nonzero ManualInsert counts as True and replaces the passed LiEMass with the
         ' catalogue e.

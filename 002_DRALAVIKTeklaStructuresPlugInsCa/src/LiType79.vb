@@ -13,7 +13,7 @@ Module LiType79
 
         Dim Profile(15) As TypeDefs.Vector
 
-        With CType(DimDataDb(strCatalog), CustomPart3DdataDB).LiDB_GetType79_34_39(strLiArtikel, LiBreiteEing)
+        With DimDataDb(strCatalog).LiDB_GetType79_34_39(strLiArtikel, LiBreiteEing)
 
             ' For each side i the inner loop draws two plates (j), then one plate of thickness U -
             ' 2t and one of thickness |r - t|.
@@ -104,7 +104,7 @@ Module LiType79
         Dim zWy As Double = LiEMass
 
         Dim Type11Data As TYPE11
-        With CType(DimDataDb(strCatalog), CustomPart3DdataDB).LiDB_GetType79_15(strLiArtikel, LiBreiteEing)
+        With DimDataDb(strCatalog).LiDB_GetType79_15(strLiArtikel, LiBreiteEing)
 
             ' Maps characters 3 to 6 to a type-11 article: a '7' in position 5 becomes '6', and a
             ' C or D in position 3 forces a final '9'. E.g. 793175 gives 113165, 79C155 gives
@@ -118,7 +118,7 @@ Module LiType79
             Else
                 strLiArtikel = "11" & Mid(strLiArtikel, 3, 4)
             End If
-            Type11Data = CType(DimDataDb(strCatalog), CustomPart3DdataDB).LiDB_GetType11(strLiArtikel)
+            Type11Data = DimDataDb(strCatalog).LiDB_GetType11(strLiArtikel)
             ' Carries the caller's offset from this record's e over to the type-11 nominal e, e.g.
             ' 300 + (350 - 320) = 330.
             LiEMass = Type11Data.e + (LiEMass - .e)
@@ -219,7 +219,7 @@ Module LiType79
 
         Dim Profile(15) As TypeDefs.Vector
 
-        With CType(DimDataDb(strCatalog), CustomPart3DdataDB).LiDB_GetType79_11(strLiArtikel, LiBreiteEing)
+        With DimDataDb(strCatalog).LiDB_GetType79_11(strLiArtikel, LiBreiteEing)
 
             Profile(0).x = -.a / 2
             Profile(0).y = -LiBreiteEing / 2
@@ -291,7 +291,7 @@ Module LiType79
         Dim zw As Double = 0
         Dim zWy As String = strLiArtikel
 
-        With CType(DimDataDb(strCatalog), CustomPart3DdataDB).LiDB_GetType79_19(strLiArtikel, LiBreiteEing)
+        With DimDataDb(strCatalog).LiDB_GetType79_19(strLiArtikel, LiBreiteEing)
             ' ey is the caller's offset from this record's e and shifts the hanger's e by the same
             ' amount, e.g. LiEMass 400, e 350, Hänger_E 200 gives 250.
             Dim e79_19 As Double = LiEMass
@@ -341,7 +341,7 @@ Module LiType79
                 LiArtikelbasic2 = Left(LiArtikelbasic2, 2) + "2" + Mid(LiArtikelbasic2, 4, 3)
             End If
 
-            Type61Data = CType(DimDataDb(strCatalog), CustomPart3DdataDB).LiDB_GetType61(LiArtikelbasic2)
+            Type61Data = DimDataDb(strCatalog).LiDB_GetType61(LiArtikelbasic2)
 
 
             Lixhäng = Type61Data.e
@@ -381,7 +381,7 @@ Module LiType79
 
             Winkel_79_34_39 = "79" & Ob_Winkel & "34"
 
-            Type79_34_39Data = CType(DimDataDb(strCatalog), CustomPart3DdataDB).LiDB_GetType79_34_39(Winkel_79_34_39, LiBreiteEing)
+            Type79_34_39Data = DimDataDb(strCatalog).LiDB_GetType79_34_39(Winkel_79_34_39, LiBreiteEing)
             ' Maximale Hänger- Etagenhöhe
             yHP3 = -e79_19 - Type79_34_39Data.e
 
@@ -462,7 +462,7 @@ Module LiType79
             Type21_1 = Type21_1 & "18"
         End If
 
-        With CType(DimDataDb(strCatalog), CustomPart3DdataDB).LiDB_GetType21(Type21_1)
+        With DimDataDb(strCatalog).LiDB_GetType21(Type21_1)
             LiType21.Li21(strCatalog, Type21_1, LiEMass, Hängerkörper)
             Hängertraverse(strCatalog, strLiArtikel, LiEMass, LiBreiteEing, .e, .x, Hängerkörper, objs)
         End With
@@ -478,7 +478,7 @@ Module LiType79
         Dim Hängerkörper As New List(Of Tekla.Structures.Model.ModelObject)
 
         Dim strHängerL As String = "18" & Mid(strLiArtikel, 3, 2) & Mid(strLiArtikel, 5, 2)
-        With CType(DimDataDb(strCatalog), CustomPart3DdataDB).LiDB_GetType18(strHängerL)
+        With DimDataDb(strCatalog).LiDB_GetType18(strHängerL)
             LiType18.Li18(strCatalog, strHängerL, LiEMass, Hängerkörper)
             RotateObjectsAboutZ(Hängerkörper, System.Math.PI / 2)
             Hängertraverse(strCatalog, strLiArtikel, LiEMass, LiBreiteEing, .E, .x, Hängerkörper, objs)
@@ -496,7 +496,7 @@ Module LiType79
 
         Dim ll As Double = 0
 
-        With CType(DimDataDb(strCatalog), CustomPart3DdataDB).LiDB_GetType79_37(strLiArtikel, ll)
+        With DimDataDb(strCatalog).LiDB_GetType79_37(strLiArtikel, ll)
 
             ll = .Lmax
 

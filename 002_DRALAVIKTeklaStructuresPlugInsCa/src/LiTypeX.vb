@@ -16,10 +16,10 @@ Module LiType46
     Dim LiTempLi As DRALAVIK.Catalog.ThreeD.DataStructures.TYPE46
 
     ' The width goes to the lookup as given, so the lookup sees 0 when no width was supplied.
-    LiTempLi = CType(modVelvavex4TsDb.DimDataDb(strCatalog), DRALAVIK.Catalog.ThreeD.Database.Database.CustomPart3DdataDB).LiDB_GetType46(strLiArtikel, LiBreiteEing)
+    LiTempLi = modVelvavex4TsDb.DimDataDb(strCatalog).LiDB_GetType46(strLiArtikel, LiBreiteEing)
     LiTempStraBr = LiTempLi.l
     ' A diameter of 0 means not given; it is then read from the catalog by article number.
-    If LiRohrDM = 0 Then LiRohrDM = CType(modVelvavex4TsDb.DimDataDb(strCatalog), DRALAVIK.Catalog.ThreeD.Database.Database.CustomPart3DdataDB).GetLiRohrDMFromClampNo(strLiArtikel)
+    If LiRohrDM = 0 Then LiRohrDM = modVelvavex4TsDb.DimDataDb(strCatalog).GetLiRohrDMFromClampNo(strLiArtikel)
     ' This must run before a is adjusted. A width of 0 means the catalog width, and adjusting
     ' first would subtract the whole of l from a.
     If LiBreiteEing = 0 Then LiBreiteEing = LiTempStraBr
@@ -87,9 +87,9 @@ Module LiType48
     Dim LiVorzeichen As Integer = -1
     Dim LiTempLi As DRALAVIK.Catalog.ThreeD.DataStructures.TYPE48
 
-    LiTempLi = CType(modVelvavex4TsDb.DimDataDb(strCatalog), DRALAVIK.Catalog.ThreeD.Database.Database.CustomPart3DdataDB).LiDB_GetType48(strLiArtikel, LiBreiteEing)
+    LiTempLi = modVelvavex4TsDb.DimDataDb(strCatalog).LiDB_GetType48(strLiArtikel, LiBreiteEing)
     LiTempStraBr = LiTempLi.l
-    If LiRohrDM = 0 Then LiRohrDM = CType(modVelvavex4TsDb.DimDataDb(strCatalog), DRALAVIK.Catalog.ThreeD.Database.Database.CustomPart3DdataDB).GetLiRohrDMFromClampNo(strLiArtikel)
+    If LiRohrDM = 0 Then LiRohrDM = modVelvavex4TsDb.DimDataDb(strCatalog).GetLiRohrDMFromClampNo(strLiArtikel)
     If LiBreiteEing = 0 Then LiBreiteEing = LiTempStraBr
     LiTempLi.a = LiTempLi.a - (LiTempStraBr - LiBreiteEing)
     ' The roller spacing c shrinks by the same width difference, so the rollers at ±c/2 follow

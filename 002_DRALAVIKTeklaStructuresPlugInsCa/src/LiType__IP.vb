@@ -8,7 +8,7 @@ Module LiType__IP
 
         Dim Profile(2) As TypeDefs.Vector
 
-        With CType(DimDataDb(strCatalog), CustomPart3DdataDB).LiDB_GetType__IP(strLiArtikel)
+        With DimDataDb(strCatalog).LiDB_GetType__IP(strLiArtikel)
 
             '  ***** Stiftchen *******
 

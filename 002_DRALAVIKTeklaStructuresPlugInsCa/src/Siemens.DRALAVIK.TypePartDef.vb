@@ -21,8 +21,7 @@ Public Class DralavikCatalogPartType45
 
 #Region "methods"
     Public Overrides Function GetLdim() As Double
-        ' DirectCast throws if DimDataDb returns any other database type for this catalogue.
-        Return DirectCast(DimDataDb(data.Catalog), Global.DRALAVIK.Catalog.ThreeD.Database.Database.CustomPart3DdataDB).LiDB_GetType45(data.PartNo, 1).l
+        Return DimDataDb(data.Catalog).LiDB_GetType45(data.PartNo, 1).l
     End Function
 
     Public Overrides Sub CreatePart(objList As List(Of Tekla.Structures.Model.ModelObject))

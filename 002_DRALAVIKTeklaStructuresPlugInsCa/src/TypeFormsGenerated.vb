@@ -41,9 +41,8 @@ Public Class DralavikCatalogPartType36 : Inherits DralavikCatalogPluginBasePartn
     End Sub
 
     Public Overrides Function GetEdim() As Double
-        ' CType throws InvalidCastException if the catalogue's database is not a
-        ' CustomPart3DdataDB. The part's e value comes from its type 36 record.
-        Return CType(modVelvavex4TsDb.DimDataDb(data.Catalog), Global.DRALAVIK.Catalog.ThreeD.Database.Database.CustomPart3DdataDB).LiDB_GetType36(data.PartNo).e
+        ' The part's e value comes from its type 36 record.
+        Return modVelvavex4TsDb.DimDataDb(data.Catalog).LiDB_GetType36(data.PartNo).e
     End Function
 
     Public Overrides Sub CreatePart(ByVal objList As System.Collections.Generic.List(Of Tekla.Structures.Model.ModelObject))
