@@ -38,12 +38,17 @@ Partial Public Module Database
                 GroupByStr = ""
                 OrderByStr = order_by_TypNr
 
+                ' Only these types hold Emin and Emax instead of E.
+                Dim HasEminEmax As Boolean = strLiType = "TYPE30" Or strLiType = "TYPE39" Or strLiType = "TYPE58...[12]" Or strLiType = "TYPE58...[3456]" Or strLiType = "TYPE29..2."
+                ' Ldim goes into the SQL text with a point as decimal separator, whatever the culture.
+                Dim LdimText As String = Ldim.ToString(System.Globalization.CultureInfo.InvariantCulture)
+
                 If HasEdim Then
                     ' strLiType is compared by plain equality, so the dots and brackets in
                     ' these names are matched literally, not as patterns.
                     If strLiType = "TYPE25" Or strLiType = "TYPE26" Then
                         SelStr = SelStr & ", X as E"
-                    ElseIf strLiType = "TYPE30" Or strLiType = "TYPE39" Or strLiType = "TYPE58...[12]" Or strLiType = "TYPE58...[3456]" Or strLiType = "TYPE29..2." Then
+                    ElseIf HasEminEmax Then
                         SelStr = SelStr & ", Emin, Emax"
                     Else
                         SelStr = SelStr & ", E"
@@ -57,43 +62,43 @@ Partial Public Module Database
                         SelStr = SelStr & ", " + SqlRound("(min(Lmax) / 3)") + " as L_min,  " + SqlRound("max(Lmax)") + " as L_max"
                         ' Ldim keeps its default of -1 when the caller gives none, so every
                         ' non-negative Lmax passes.
-                        WhereClauseStr = "where Lmax >= " & Ldim.ToString(System.Globalization.CultureInfo.InvariantCulture)
+                        WhereClauseStr = "where Lmax >= " & LdimText
                     ElseIf strLiType = "TYPE79..11" Then
                         SelStr = SelStr & ", " + SqlRound("(min(Lmax) / 3)") + " as L_min,  " + SqlRound("max(Lmax)") + " as L_max"
-                        WhereClauseStr = "where Lmax >= " & Ldim.ToString(System.Globalization.CultureInfo.InvariantCulture)
+                        WhereClauseStr = "where Lmax >= " & LdimText
                     ElseIf strLiType = "TYPE79..[12]7" Then
                         SelStr = SelStr & ", " + SqlRound("(min(Lmax) / 3)") + " as L_min,  " + SqlRound("max(Lmax)") + " as L_max"
-                        WhereClauseStr = "where Lmax >= " & Ldim.ToString(System.Globalization.CultureInfo.InvariantCulture)
+                        WhereClauseStr = "where Lmax >= " & LdimText
                     ElseIf strLiType = "TYPE79..19" Then
                         SelStr = SelStr & ", " + SqlRound("(min(Lmax) / 3)") + " as L_min,  " + SqlRound("max(Lmax)") + " as L_max"
-                        WhereClauseStr = "where Lmax >= " & Ldim.ToString(System.Globalization.CultureInfo.InvariantCulture)
+                        WhereClauseStr = "where Lmax >= " & LdimText
                     ElseIf strLiType = "TYPE79..37" Then
                         SelStr = SelStr & ", " + SqlRound(" (min(Lmax) / 3)") + " as L_min, " + SqlRound("max(Lmax)") + " as L_max"
-                        WhereClauseStr = "where Lmax >= " & Ldim.ToString(System.Globalization.CultureInfo.InvariantCulture)
+                        WhereClauseStr = "where Lmax >= " & LdimText
                     ElseIf strLiType = "TYPE79..3[49]" Then
                         SelStr = SelStr & ", " + SqlRound(" (min(L) / 3)") + " as L_min,  " + SqlRound("max(L)") + " as L_max"
-                        WhereClauseStr = "where L >= " & Ldim.ToString(System.Globalization.CultureInfo.InvariantCulture)
+                        WhereClauseStr = "where L >= " & LdimText
                     ElseIf strLiType = "TYPE20.9.." Then
                         SelStr = SelStr & ",  " + SqlRound("min(L_min)") + "as L_min,  " + SqlRound(" max(L_max)") + " as L_max"
-                        WhereClauseStr = "where L_max >= " & Ldim.ToString(System.Globalization.CultureInfo.InvariantCulture)
+                        WhereClauseStr = "where L_max >= " & LdimText
                     ElseIf strLiType = "TYPE27.9.." Then
                         SelStr = SelStr & ",  " + SqlRound("min(Lmin)") + " as L_min,  " + SqlRound("max(Lmax)") + " as L_max"
-                        WhereClauseStr = "where Lmax >= " & Ldim.ToString(System.Globalization.CultureInfo.InvariantCulture)
+                        WhereClauseStr = "where Lmax >= " & LdimText
                     ElseIf strLiType = "TYPE33" Then
                         SelStr = SelStr & ",  " + SqlRound("min(Lmin)") + " as L_min, " + SqlRound(" max(Lmax)") + " as L_max"
-                        WhereClauseStr = "where Lmax >= " & Ldim.ToString(System.Globalization.CultureInfo.InvariantCulture)
+                        WhereClauseStr = "where Lmax >= " & LdimText
                     ElseIf strLiType = "TYPE65, 66 & 67" Then
                         SelStr = SelStr & ", " + SqlRound("(min(L) / 3)") + " as L_min,  " + SqlRound("max(L)") + " as L_max"
-                        WhereClauseStr = "where L >= " & Ldim.ToString(System.Globalization.CultureInfo.InvariantCulture)
+                        WhereClauseStr = "where L >= " & LdimText
                     Else
                         SelStr = SelStr & ",  " + SqlRound("min(L)") + " as L_min,  " + SqlRound("max(L)") + " as L_max"
-                        WhereClauseStr = "where L >= " & Ldim.ToString(System.Globalization.CultureInfo.InvariantCulture)
+                        WhereClauseStr = "where L >= " & LdimText
                     End If
                     ' The length columns are aggregates, so the rows must be grouped by the
                     ' plain columns selected with them.
                     GroupByStr = "GROUP BY TypNr"
                     If HasEdim Then
-                        If strLiType = "TYPE30" Or strLiType = "TYPE39" Or strLiType = "TYPE58...[12]" Or strLiType = "TYPE58...[3456]" Or strLiType = "TYPE29..2." Then
+                        If HasEminEmax Then
                             GroupByStr = GroupByStr & ", Emin, Emax"
                         Else
                             GroupByStr = GroupByStr & ", E"
@@ -142,9 +147,8 @@ Partial Public Module Database
                                     aLiType(2, TableNr) = Nothing
                                 End If
                                 If HasEdim Then
-                                    ' This list must match the one used when building the
-                                    ' select. Only those types return Emin and Emax columns.
-                                    If strLiType = "TYPE30" Or strLiType = "TYPE39" Or strLiType = "TYPE58...[12]" Or strLiType = "TYPE58...[3456]" Or strLiType = "TYPE29..2." Then
+                                    ' Only these types return Emin and Emax columns.
+                                    If HasEminEmax Then
                                         aLiType(3, TableNr) = objDataReader("Emin")
                                         aLiType(4, TableNr) = objDataReader("Emax")
                                     ElseIf strLiType = "TYPE16..15" Or strLiType = "TYPE16..25" Or Left(strLiType, 6) = "TYPE19" Then
