@@ -389,14 +389,12 @@ Friend Module LiType49
         If Zapfen1 = "G3" Or Zapfen1 = "G4" Or Zapfen1 = "G2A" Then
             Dim hp8, hp6, hp7 As ModelObject
             hp8 = Tekla.Structures.Model.Operations.Operation.CopyObject(polyBM, New Tekla.Structures.Geometry3d.Vector(0, 0, 0))
-            If Not (ContourPlateCopy Is Nothing) Then
-                hp6 = Tekla.Structures.Model.Operations.Operation.CopyObject(ContourPlate, New Tekla.Structures.Geometry3d.Vector(0, 0, 0))
-                hp7 = Tekla.Structures.Model.Operations.Operation.CopyObject(ContourPlateCopy, New Tekla.Structures.Geometry3d.Vector(0, 0, 0))
-            End If
 
             RotateObject(hp8, PI / 2, New Tekla.Structures.Geometry3d.Point(0, 0, _Type49_2.E1), New Tekla.Structures.Geometry3d.Vector(1, 0, 0))
             objs.Add(hp8)
             If Not (ContourPlateCopy Is Nothing) Then
+                hp6 = Tekla.Structures.Model.Operations.Operation.CopyObject(ContourPlate, New Tekla.Structures.Geometry3d.Vector(0, 0, 0))
+                hp7 = Tekla.Structures.Model.Operations.Operation.CopyObject(ContourPlateCopy, New Tekla.Structures.Geometry3d.Vector(0, 0, 0))
                 RotateObject(hp6, PI / 2, New Tekla.Structures.Geometry3d.Point(0, 0, _Type49_2.E1), New Tekla.Structures.Geometry3d.Vector(1, 0, 0))
                 objs.Add(hp6)
                 RotateObject(hp7, PI / 2, New Tekla.Structures.Geometry3d.Point(0, 0, _Type49_2.E1), New Tekla.Structures.Geometry3d.Vector(1, 0, 0))
@@ -407,14 +405,12 @@ Friend Module LiType49
         If Zapfen1 = "G3" Or Zapfen1 = "G4" Then
             Dim hp8, hp6, hp7 As ModelObject
             hp8 = Tekla.Structures.Model.Operations.Operation.CopyObject(polyBM, New Tekla.Structures.Geometry3d.Vector(0, 0, 0))
-            If Not (ContourPlateCopy Is Nothing) Then
-                hp6 = Tekla.Structures.Model.Operations.Operation.CopyObject(ContourPlate, New Tekla.Structures.Geometry3d.Vector(0, 0, 0))
-                hp7 = Tekla.Structures.Model.Operations.Operation.CopyObject(ContourPlateCopy, New Tekla.Structures.Geometry3d.Vector(0, 0, 0))
-            End If
 
             RotateObject(hp8, -PI / 2, New Tekla.Structures.Geometry3d.Point(0, 0, _Type49_2.E1), New Tekla.Structures.Geometry3d.Vector(1, 0, 0))
             objs.Add(hp8)
             If Not (ContourPlateCopy Is Nothing) Then
+                hp6 = Tekla.Structures.Model.Operations.Operation.CopyObject(ContourPlate, New Tekla.Structures.Geometry3d.Vector(0, 0, 0))
+                hp7 = Tekla.Structures.Model.Operations.Operation.CopyObject(ContourPlateCopy, New Tekla.Structures.Geometry3d.Vector(0, 0, 0))
                 RotateObject(hp6, -PI / 2, New Tekla.Structures.Geometry3d.Point(0, 0, _Type49_2.E1), New Tekla.Structures.Geometry3d.Vector(1, 0, 0))
                 objs.Add(hp6)
                 RotateObject(hp7, -PI / 2, New Tekla.Structures.Geometry3d.Point(0, 0, _Type49_2.E1), New Tekla.Structures.Geometry3d.Vector(1, 0, 0))
@@ -426,14 +422,12 @@ Friend Module LiType49
         If Zapfen1 = "G4" Or Zapfen1 = "G2P" Then
             Dim hp8, hp6, hp7 As ModelObject
             hp8 = Tekla.Structures.Model.Operations.Operation.CopyObject(polyBM, New Tekla.Structures.Geometry3d.Vector(0, 0, 0))
-            If Not (ContourPlateCopy Is Nothing) Then
-                hp6 = Tekla.Structures.Model.Operations.Operation.CopyObject(ContourPlate, New Tekla.Structures.Geometry3d.Vector(0, 0, 0))
-                hp7 = Tekla.Structures.Model.Operations.Operation.CopyObject(ContourPlateCopy, New Tekla.Structures.Geometry3d.Vector(0, 0, 0))
-            End If
 
             RotateObject(hp8, PI, New Tekla.Structures.Geometry3d.Point(0, 0, _Type49_2.E1), New Tekla.Structures.Geometry3d.Vector(1, 0, 0))
             objs.Add(hp8)
             If Not (ContourPlateCopy Is Nothing) Then
+                hp6 = Tekla.Structures.Model.Operations.Operation.CopyObject(ContourPlate, New Tekla.Structures.Geometry3d.Vector(0, 0, 0))
+                hp7 = Tekla.Structures.Model.Operations.Operation.CopyObject(ContourPlateCopy, New Tekla.Structures.Geometry3d.Vector(0, 0, 0))
                 RotateObject(hp6, PI, New Tekla.Structures.Geometry3d.Point(0, 0, _Type49_2.E1), New Tekla.Structures.Geometry3d.Vector(1, 0, 0))
                 objs.Add(hp6)
                 RotateObject(hp7, PI, New Tekla.Structures.Geometry3d.Point(0, 0, _Type49_2.E1), New Tekla.Structures.Geometry3d.Vector(1, 0, 0))
