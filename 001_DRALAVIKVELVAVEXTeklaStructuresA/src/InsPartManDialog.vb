@@ -86,7 +86,6 @@ Public Class InsPartManDialog
             ' SelectedIndex is -1 while the list has no current item; the fields are then left as
             ' they are.
             If 0 > nSelIndex Then
-                DimChanging = PrevState
                 Exit Sub
             End If
 
@@ -156,10 +155,9 @@ Public Class InsPartManDialog
             ' Selecting the first entry fills the dimension boxes while DimChanging is still True,
             ' so no check is started.
             cbArtNo.SelectedIndex = 0
-
-            DimChanging = PrevState
         Catch ex As Exception
             Logger.ShowExceptionMessage(Translator.Translate("albl_ErrorCbBoxPartNo"), ex)
+        Finally
             DimChanging = PrevState
         End Try
     End Sub
