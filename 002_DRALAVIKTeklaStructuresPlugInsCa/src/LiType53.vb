@@ -453,7 +453,6 @@ Module LiType53
         Call TransformObjFuncs.RotateObjectAboutZ(P, System.Math.PI)
         Call TransformObjFuncs.MoveObject(P, P2_x.x, P2_x.y, P2_x.z)
         objs.Add(P)
-        Call TransformObjFuncs.MoveObject(P, 0, 0, typ53.h)
     End Sub
 
     '================================================================================================================

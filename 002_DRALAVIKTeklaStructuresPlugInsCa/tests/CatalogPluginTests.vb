@@ -37,8 +37,11 @@ Public Class CatalogPluginTests
     Public Sub BoltsSitAtTheFourCorners()
         ' The four bolts of diameter c sit at the four corners.
         Dim row = Db().LiDB_GetType53_29("531129")
-        Dim bolts = HostModel.Insert("DRALAVIK_CATALOG_PART__TYPE_53", New Point(0, 0, 0), "Catalog", "2020", "partno", "531129").Where(Function(o) o("kind") = "BooleanPart" AndAlso HostModel.Profile(o) = "D" & row.c)
+        Dim parts = HostModel.Insert("DRALAVIK_CATALOG_PART__TYPE_53", New Point(0, 0, 0), "Catalog", "2020", "partno", "531129").Where(Function(o) o("kind") = "BooleanPart").ToList()
+        Dim bolts = parts.Where(Function(o) HostModel.Profile(o) = "D" & row.c)
         Assert.Equal(4, bolts.Select(Function(o) String.Join(",", HostModel.Points(o)(0))).Distinct().Count())
+        ' The two pins of diameter D1, one at each end, lie at one height.
+        Assert.Single(parts.Where(Function(o) HostModel.Profile(o) = "D" & row.D1).Select(Function(o) HostModel.Points(o)(0)(2)).Distinct())
     End Sub
 
     <Fact>
