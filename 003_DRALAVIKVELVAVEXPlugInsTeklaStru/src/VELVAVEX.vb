@@ -824,7 +824,7 @@ Public Class VELVAVEX
                     End If
                 End If
             End If
-            ConPointNormal = New Vector(piecePartBridge.EndPoint - piecePartBridge.StartPoint).GetNormal()
+            If Not IsNothing(piecePartBridge) Then ConPointNormal = New Vector(piecePartBridge.EndPoint - piecePartBridge.StartPoint).GetNormal()
             ConPoint2 = New Point(0, 0, 0)
             ConPoint2Normal = New Vector(1, 0, 0)
             ini = ""

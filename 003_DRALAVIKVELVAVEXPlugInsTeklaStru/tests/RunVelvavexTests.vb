@@ -53,6 +53,12 @@ Public Class RunVelvavexTests
     End Sub
 
     <Fact>
+    Public Sub SupportOnAPartThatIsNotABeamStartsAtThePickedPoint()
+        Dim lines = Run({Pipe, "2 ContourPlate profile=PL20 material=S235 points=1500,-500,1000;2500,-500,1000;2500,500,1000"}, "1" & vbLf & "2" & vbLf & "2000 0 900" & vbLf).Item1
+        Assert.Contains(" frame=1,0,0;0,1,0;0,0,1;2000,0,900 ", Components(lines, "VelveLio").Single())
+    End Sub
+
+    <Fact>
     Public Sub ConfigLevelIsTheHighestDigitOfCfg()
         Dim model = {Pipe, "2 Beam profile=HEB200 material=S235 points=2000,-1000,1000;2000,1000,1000"}
         ' Level 5 is configuration 17 of the design program, level 1 is 13, no level is 0.
